@@ -1,0 +1,97 @@
+Option Strict Off
+Option Explicit On
+
+Friend Class Frm_Msg
+	Inherits System.Windows.Forms.Form
+
+	Private Sub Cmd_SendMsg_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Cmd_SendMsg.Click
+		Dim P_Handle As Integer
+		
+		On Error GoTo Errors_Occur
+
+		' Matches by title only; zero means the helper window is absent and nothing is sent.
+		P_Handle = FindWindow(vbNullString, "{8f16750d-97df-4e1e-b002-1c4fce0bcebe}")
+
+        If P_Handle <> 0 Then
+
+            Txt_Function.Text = "Hello,World!"
+            ' Sends the two boxes' window handles as the message parameters, not their text.
+            SendMessage(P_Handle, 1225, Txt_Function.Handle.ToInt64, Txt_Result.Handle.ToInt64)
+
+        End If
+
+        Exit Sub
+
+Errors_Occur:
+		MsgBox("Querying data fails.", MsgBoxStyle.Critical, "AutoXlsTable")
+	End Sub
+
+	Private Sub Frm_Msg_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
+
+        Dim P_Handle As Integer
+		
+		On Error GoTo Errors_Occur
+
+		P_Handle = FindWindow(vbNullString, "{8f16750d-97df-4e1e-b002-1c4fce0bcebe}")
+
+        If P_Handle <> 0 Then
+
+            ' Gives the helper this box's handle; text it writes there raises TextChanged below.
+            SendMessage(P_Handle, 1228, Txt_Msg.Handle.ToInt64, 0)
+
+        End If
+
+        Exit Sub
+
+Errors_Occur:
+		MsgBox("Querying data fails.", MsgBoxStyle.Critical, "AutoXlsTable")
+
+    End Sub
+
+    Private Sub Frm_Msg_FormClosed(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+
+
+        On Error Resume Next
+
+
+        oXL.XlsApp.Quit()
+
+    End Sub
+
+    Private Sub Txt_Msg_TextChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Txt_Msg.TextChanged
+
+        On Error Resume Next
+
+        ' Exact key transfers without alignment; the key inside other text, in any case, transfers
+        ' with alignment.
+        If Trim(Txt_Msg.Text) = "{40818618-BF95-483b-9919-1B2B5467EA4E}" Then
+
+            SetDateAndNumHAlign(False)
+
+            TransAllDataToAcad(False)
+
+            ' Clearing re-fires this handler with empty text, which matches neither branch.
+            Txt_Msg.Text = ""
+
+
+        ElseIf InStr(1, Trim(Txt_Msg.Text), "{40818618-BF95-483b-9919-1B2B5467EA4E}", CompareMethod.Text) > 0 Then
+
+            SetDateAndNumHAlign(True)
+
+            TransAllDataToAcad(True)
+
+            Txt_Msg.Text = ""
+        End If
+
+    End Sub
+    Private Sub Txt_List_TextChanged(sender As Object, e As EventArgs) Handles Txt_List.TextChanged
+
+        On Error Resume Next
+
+        List_Result.Items.Add(Txt_List.Text)
+
+        Txt_List.Text = ""
+
+
+    End Sub
+End Class

@@ -249,8 +249,6 @@ Module CommonModule
     Public Const PREFUNCFIX = "Funtion("
 
     Public Const Xls_MsgDlgCaption = "{831728eb-3e89-4eca-9ad7-ba9455f7d13d}"
-    Public Declare Function SendMessage Lib "user32" Alias "SendMessageA" (ByVal hWnd As Long, ByVal wMsg As Long, ByVal wParam As Long, ByVal lParam As Long) As Long
-    Public Declare Function FindWindow Lib "user32" Alias "FindWindowA" (ByVal lpClassName As String, ByVal lpWindowName As String) As Long
     Public WithEvents oXL As New CXlsApp
     Public nChartNum As Short
     Public WithEvents XlsTableCommandBar As Microsoft.Office.Core.CommandBar
@@ -282,23 +280,11 @@ Module CommonModule
     Public Const XlsTable_Addin_Error17 As String = "The color index of line is invalid."
     Public Const XlsTable_Addin_Error18 As String = "Your entry cannot be used. An integer or decimal number may be required."
 
-    Public Declare Function RegCreateKeyEx Lib "advapi32.dll" Alias "RegCreateKeyExA" (ByVal hKey As Long, ByVal lpSubKey As String, ByVal reserved As Long, ByVal lpClass As String, ByVal dwOptions As Long, ByVal samDesired As Long, ByRef lpSecurityAttributes As SECURITY_ATTRIBUTES, ByRef phkResult As Long, ByRef lpdwDisposition As Long) As Long
-    Public Declare Function RegQueryValueEx Lib "advapi32.dll" Alias "RegQueryValueExA" (ByVal hKey As Long, ByVal lpValueName As String, ByVal lpReserved As Long, ByRef lpType As Long, ByVal lpData As String, ByRef lpcbData As Long) As Long
-    Public Declare Function RegCloseKey Lib "advapi32.dll" (ByVal hKey As Long) As Long
-    Public Declare Function RegSetValueEx Lib "advapi32.dll" Alias "RegSetValueExA" (ByVal hKey As Long, ByVal lpValueName As String, ByVal reserved As Long, ByVal dwType As Long, ByVal lpData As String, ByVal cbData As Long) As Long
-    Public Declare Function RegOpenKeyEx Lib "advapi32.dll" Alias "RegOpenKeyExA" (ByVal hKey As Long, ByVal lpSubKey As String, ByVal ulOptions As Long, ByVal samDesired As Long, ByRef phkResult As Long) As Long
-    Public Declare Function GetTempPathA Lib "kernel32" (ByVal nBufferLength As Long, ByVal lpBuffer As String) As Long
     Private Declare Sub CopyMemoryToStr Lib "kernel32" Alias "RtlMoveMemory" (ByVal strDst As String, ByVal pScr As Long, ByVal length As Long)
     Private Declare Sub CopyMemoryStr Lib "kernel32" Alias "RtlMoveMemory" (ByVal strDst As Long, ByVal pScr As String, ByVal length As Long)
     Private Declare Function OpenFileMapping Lib "kernel32" Alias "OpenFileMappingA" (ByVal dwDesiredAccess As Long, ByVal bInheritHandle As Long, ByVal lpName As String) As Long
-    Public Declare Function CreateFileMapping Lib "kernel32" Alias "CreateFileMappingA" (ByVal hFile As Long, ByVal lpFileMappingAttributes As Long, ByVal flProtect As Long, ByVal dwMaximumSizeHigh As Long, ByVal dwMaximumSizeLow As Long, ByVal lpName As String) As Long
     Private Declare Function CreateEvent Lib "kernel32" Alias "CreateEventA" (ByVal lpEventAttributes As SECURITY_ATTRIBUTES, ByVal bManualReset As Long, ByVal bInitialState As Long, ByVal lpName As String) As Long
     Private Declare Function SetEvent Lib "kernel32" (ByVal hEvent As Long) As Long
-    Private Declare Function CloseHandle Lib "kernel32" (ByVal hObject As Long) As Long
-    Private Declare Sub ZeroMemory Lib "kernel32" Alias "RtlZeroMemory" (ByVal Destination As Long, ByVal length As Long)
-    Private Declare Sub CopyMemory Lib "kernel32" Alias "RtlMoveMemory" (ByVal Destination As Long, ByVal Source As IntPtr, ByVal length As Long)
-    Public Declare Function UnmapViewOfFile Lib "kernel32" (ByVal lpBaseAddress As Long) As Long
-    Public Declare Function MapViewOfFile Lib "kernel32" (ByVal hFileMappingObject As Long, ByVal dwDesiredAccess As Long, ByVal dwFileOffsetHigh As Long, ByVal dwFileOffsetLow As Long, ByVal dwNumberOfBytesToMap As Long) As Long
     Public MapFileName As String
     Public MapHandle As Long
     Public MapAddress As Long
@@ -315,6 +301,7 @@ Module CommonModule
     Private Const PAGE_READWRITE As Short = 1
     Private Const ERROR_ALREADY_EXISTS As Short = 183
     Public Const REG_SZ As Short = 1
+    Public Const REG_OPTION_NON_VOLATILE As Integer = 0
     Public Const KEY_SET_VALUE  As Integer = &H2
     Public Const KEY_QUERY_VALUE As Integer = &H1
     Public Const HKEY_CURRENT_USER  As Integer = &H80000001

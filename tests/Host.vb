@@ -1,0 +1,88 @@
+' Test helpers: one thread runs every form, as Excel's own thread does; message boxes are answered
+' by the button a test names; Connect starts the CAD stand-in, the Excel stand-in and the add-in as
+' the host example does.
+Imports System.Runtime.ExceptionServices
+Imports System.Threading
+Imports Extensibility
+Imports Microsoft.Win32
+
+Friend Module Host
+    Public Const SettingsKey As String = "Software\AutoXlsTable\Tests"
+    Public Cad As CadWindow
+    Public Excel As Microsoft.Office.Interop.Excel.Application
+    Public AddIn As Connect
+    Private Marshaller As Control
+
+    ''' <summary>Runs the action on the forms' thread and throws what it threw.</summary>
+    Public Sub OnUi(ByVal action As Action)
+        If Marshaller Is Nothing Then
+            Dim ready As New ManualResetEvent(False)
+            Dim ui As New Thread(Sub()
+                                     Marshaller = New Control()
+                                     Marshaller.CreateControl()
+                                     ready.Set()
+                                     Application.Run()
+                                 End Sub)
+            ui.IsBackground = True
+            ui.SetApartmentState(ApartmentState.STA)
+            ui.Start()
+            ready.WaitOne()
+        End If
+        Dim failure As Exception = Nothing
+        Marshaller.Invoke(Sub()
+                              Try
+                                  action()
+                              Catch ex As Exception
+                                  failure = ex
+                              End Try
+                          End Sub)
+        If failure IsNot Nothing Then ExceptionDispatchInfo.Capture(failure).Throw()
+    End Sub
+
+    ''' <summary>Runs the action on the forms' thread, answering each message box it shows with the
+    ''' button captioned answer; returns the texts of those boxes.</summary>
+    Public Function Answering(ByVal answer As String, ByVal action As Action) As List(Of String)
+        Dim texts As New List(Of String)
+        OnUi(Sub()
+                 Dim timer As New System.Windows.Forms.Timer With {.Interval = 50}
+                 AddHandler timer.Tick,
+                     Sub()
+                         For Each box As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.GetType().Name = "MessageBoxForm").ToList()
+                             texts.Add(box.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(box))
+                             box.Controls.OfType(Of Button)().First(Function(b) b.Text.Replace("&", "") = answer).PerformClick()
+                         Next
+                     End Sub
+                 timer.Start()
+                 Try
+                     action()
+                 Finally
+                     timer.Dispose()
+                 End Try
+             End Sub)
+        Return texts
+    End Function
+
+    ''' <summary>Starts as the example does, with an empty settings key: the CAD stand-in with the sample
+    ''' drawing, the Excel stand-in with a new workbook, and a new add-in connected by its ProgId.</summary>
+    Public Sub Connect()
+        OnUi(Sub()
+                 Registry.CurrentUser.DeleteSubKeyTree(SettingsKey, False)
+                 Cad?.Close()
+                 Cad = New CadWindow(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Sample.drawing.txt"), SettingsKey)
+                 Cad.Show()
+                 Excel = New Microsoft.Office.Interop.Excel.Application()
+                 Excel.Workbooks.Add()
+                 ' A host process connects the add-in once; these module objects are made anew here so
+                 ' that each test connects as at a first start.
+                 oXL = New CXlsApp()
+                 m_Frm_Msg = New Frm_Msg()
+                 m_Frm_Prog = New Frm_Prog()
+                 m_Frm_Setup_All = New Frm_Setup_All()
+                 m_Frm_Font = New Frm_Font()
+                 m_Frm_WidthAndHeight = New Frm_WidthAndHeight()
+                 m_Frm_InsertFunc = New Frm_InsertFunc()
+                 AddIn = CreateObject("BrariRel.Connect")
+                 AddIn.OnConnection(Excel, ext_ConnectMode.ext_cm_Startup, AddIn, Nothing)
+             End Sub)
+    End Sub
+End Module

@@ -8,7 +8,7 @@ Public Class ExcelWindow
     Inherits Form
 
     Private ReadOnly App As Microsoft.Office.Interop.Excel.Application
-    Private ReadOnly Menu As New MenuStrip()
+    Private ReadOnly MenuBar As New MenuStrip()
     Private ReadOnly Bars As New FlowLayoutPanel With {.Dock = DockStyle.Top, .AutoSize = True}
     Private ReadOnly Tabs As New TabControl With {.Dock = DockStyle.Fill}
     Private ReadOnly Timer As New System.Windows.Forms.Timer With {.Interval = 300}
@@ -22,8 +22,8 @@ Public Class ExcelWindow
         ClientSize = New Size(760, 480)
         Controls.Add(Tabs)
         Controls.Add(Bars)
-        Controls.Add(Menu)
-        MainMenuStrip = Menu
+        Controls.Add(MenuBar)
+        MainMenuStrip = MenuBar
         AddHandler Tabs.SelectedIndexChanged, Sub() If Tabs.SelectedTab IsNot Nothing Then CType(Tabs.SelectedTab.Tag, Worksheet).Activate()
         AddHandler Timer.Tick, Sub() Refresh_()
         Timer.Start()
@@ -46,13 +46,13 @@ Public Class ExcelWindow
     End Sub
 
     Private Sub ShowBars()
-        Menu.Items.Clear()
+        MenuBar.Items.Clear()
         Dim file As New ToolStripMenuItem("File")
         file.DropDownItems.Add("New", Nothing, Sub() App.Workbooks.Add())
         file.DropDownItems.Add("Open...", Nothing, Sub() OpenWorkbook())
         file.DropDownItems.Add("Save", Nothing, Sub() SaveWorkbook())
         file.DropDownItems.Add("Close", Nothing, Sub() App.ActiveWorkbook?.Close())
-        Menu.Items.Add(file)
+        MenuBar.Items.Add(file)
         Bars.Controls.Clear()
         For Each bar As CommandBar In App.CommandBars
             If bar.IsMenuBar Then
@@ -63,7 +63,7 @@ Public Class ExcelWindow
                             item.DropDownItems.Add(New ToolStripMenuItem(ctl.Caption, Nothing, AddressOf Run) With {.Tag = ctl, .Enabled = ctl.Enabled})
                         Next
                     End If
-                    Menu.Items.Add(item)
+                    MenuBar.Items.Add(item)
                 Next
             ElseIf bar.Visible Then
                 Dim strip As New ToolStrip With {.Dock = DockStyle.None, .GripStyle = ToolStripGripStyle.Hidden}

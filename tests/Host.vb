@@ -62,11 +62,17 @@ Friend Module Host
         Return texts
     End Function
 
-    ''' <summary>Starts as the example does, with an empty settings key: the CAD stand-in with the sample
-    ''' drawing, the Excel stand-in with a new workbook, and a new add-in connected by its ProgId.</summary>
-    Public Sub Connect()
+    ''' <summary>Starts as the example does, with the settings key holding only the given name and value
+    ''' pairs: the CAD stand-in with the sample drawing, the Excel stand-in with a new workbook, and a
+    ''' new add-in connected by its ProgId.</summary>
+    Public Sub Connect(ParamArray settings() As String)
         OnUi(Sub()
                  Registry.CurrentUser.DeleteSubKeyTree(SettingsKey, False)
+                 Using key As RegistryKey = Registry.CurrentUser.CreateSubKey(SettingsKey)
+                     For i As Integer = 0 To settings.Length - 1 Step 2
+                         key.SetValue(settings(i), settings(i + 1))
+                     Next
+                 End Using
                  Cad?.Close()
                  Cad = New CadWindow(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Sample.drawing.txt"), SettingsKey)
                  Cad.Show()

@@ -62,6 +62,17 @@ Friend Module Host
         Return texts
     End Function
 
+    ''' <summary>Clicks the add-in's toolbar button with this caption, as a person does in Excel's window.</summary>
+    Public Sub Command(ByVal caption As String)
+        CType(Excel.CommandBars("AutoXlsTable").Controls(caption), Microsoft.Office.Core.CommandBarButton).Execute()
+    End Sub
+
+    ''' <summary>Selects a cell or block of the active sheet by its address.</summary>
+    Public Function SelectCells(ByVal address As String) As Microsoft.Office.Interop.Excel.Range
+        SelectCells = Excel.ActiveSheet.Range(address)
+        SelectCells.Select()
+    End Function
+
     ''' <summary>Starts as the example does, with the settings key holding only the given name and value
     ''' pairs: the CAD stand-in with the sample drawing, the Excel stand-in with a new workbook, and a
     ''' new add-in connected by its ProgId.</summary>

@@ -134,6 +134,12 @@ Public Class CadWindow
         End Select
     End Sub
 
+    Protected Overrides Sub OnFormClosed(ByVal e As FormClosedEventArgs)
+        If MapHandle <> 0 Then CloseHandle(MapHandle)
+        MapHandle = 0
+        MyBase.OnFormClosed(e)
+    End Sub
+
     ''' <summary>Asks the add-in for an update as the CAD program does, through its message box, and
     ''' lists what arrives.</summary>
     Public Sub RequestUpdate(ByVal request As String)

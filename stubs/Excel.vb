@@ -638,9 +638,7 @@ Namespace Microsoft.Office.Interop.Excel
 
         Public Property ColumnWidth As Object
             Get
-                Dim w As Double = 8.43
-                Sheet.ColumnWidths.TryGetValue(C1, w)
-                Return w
+                Return If(Sheet.ColumnWidths.ContainsKey(C1), Sheet.ColumnWidths(C1), 8.43)
             End Get
             Set(ByVal value As Object)
                 For c As Integer = C1 To C2
@@ -652,9 +650,7 @@ Namespace Microsoft.Office.Interop.Excel
 
         Private Function RowPoints(ByVal r As Integer, ByVal hiddenIsZero As Boolean) As Double
             If hiddenIsZero AndAlso Sheet.HiddenRows.Contains(r) Then Return 0
-            Dim h As Double = 12.75
-            Sheet.RowHeights.TryGetValue(r, h)
-            Return h
+            Return If(Sheet.RowHeights.ContainsKey(r), Sheet.RowHeights(r), 12.75)
         End Function
 
         ''' <summary>A column's width in points: characters of the default font (7 pixels) plus 5 pixels of margin.</summary>
@@ -1083,9 +1079,7 @@ Namespace Microsoft.Office.Interop.Excel
 
         Default Public Property Item(ByVal Index As Integer) As Single
             Get
-                Dim v As Single = 0
-                Values.TryGetValue(Index, v)
-                Return v
+                Return If(Values.ContainsKey(Index), Values(Index), 0)
             End Get
             Set(ByVal value As Single)
                 Values(Index) = value

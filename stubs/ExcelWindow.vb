@@ -19,6 +19,8 @@ Public Class ExcelWindow
         Me.App = app
         app.Window = Me
         Text = "Microsoft Excel"
+        StartPosition = FormStartPosition.Manual
+        Location = New Point(0, 0)
         ClientSize = New Size(760, 480)
         Controls.Add(Tabs)
         Controls.Add(Bars)

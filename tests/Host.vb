@@ -39,27 +39,61 @@ Friend Module Host
         If failure IsNot Nothing Then ExceptionDispatchInfo.Capture(failure).Throw()
     End Sub
 
-    ''' <summary>Runs the action on the forms' thread, answering each message box it shows with the
-    ''' button captioned answer; returns the texts of those boxes.</summary>
-    Public Function Answering(ByVal answer As String, ByVal action As Action) As List(Of String)
-        Dim texts As New List(Of String)
+    ''' <summary>Runs the action on the forms' thread with a timer calling tick meanwhile, as a person
+    ''' would act on the dialogs that the action shows; throws what either threw.</summary>
+    Private Sub WhileRunning(ByVal tick As Action, ByVal action As Action)
         OnUi(Sub()
+                 Dim failure As Exception = Nothing
                  Dim timer As New System.Windows.Forms.Timer With {.Interval = 50}
-                 AddHandler timer.Tick,
-                     Sub()
-                         For Each box As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.GetType().Name = "MessageBoxForm").ToList()
-                             texts.Add(box.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(box))
-                             box.Controls.OfType(Of Button)().First(Function(b) b.Text.Replace("&", "") = answer).PerformClick()
-                         Next
-                     End Sub
+                 AddHandler timer.Tick, Sub()
+                                            Try
+                                                tick()
+                                            Catch ex As Exception
+                                                failure = ex
+                                                Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Modal).ToList().ForEach(Sub(f) f.Hide())
+                                            End Try
+                                        End Sub
                  timer.Start()
                  Try
                      action()
                  Finally
                      timer.Dispose()
                  End Try
+                 If failure IsNot Nothing Then ExceptionDispatchInfo.Capture(failure).Throw()
              End Sub)
+    End Sub
+
+    ''' <summary>Runs the action, answering each message box it shows with the button captioned
+    ''' answer; returns the texts of those boxes.</summary>
+    Public Function Answering(ByVal answer As String, ByVal action As Action) As List(Of String)
+        Dim texts As New List(Of String)
+        WhileRunning(Sub()
+                         For Each box As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.GetType().Name = "MessageBoxForm").ToList()
+                             texts.Add(box.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(box))
+                             box.Controls.OfType(Of Button)().First(Function(b) b.Text.Replace("&", "") = answer).PerformClick()
+                         Next
+                     End Sub, action)
         Return texts
+    End Function
+
+    ''' <summary>Runs the action, handing the dialog of type T that it shows to handle.</summary>
+    Public Sub InDialog(Of T As Form)(ByVal handle As Action(Of T), ByVal action As Action)
+        WhileRunning(Sub()
+                         Dim dialog As T = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(f) f.Visible)
+                         If dialog IsNot Nothing Then handle(dialog)
+                     End Sub, action)
+    End Sub
+
+    ''' <summary>Raises a control's event as a person's action does, e.g. Click or Leave.</summary>
+    Public Sub Raise(ByVal control As Control, ByVal eventName As String)
+        GetType(Control).GetMethod("On" & eventName, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(control, {EventArgs.Empty})
+    End Sub
+
+    ''' <summary>A value stored under the settings key.</summary>
+    Public Function Stored(ByVal name As String) As String
+        Using key As RegistryKey = Registry.CurrentUser.OpenSubKey(SettingsKey)
+            Return key.GetValue(name)
+        End Using
     End Function
 
     ''' <summary>Clicks the add-in's toolbar button with this caption, as a person does in Excel's window.</summary>

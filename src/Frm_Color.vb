@@ -47,8 +47,8 @@ Partial Friend Class Frm_Color
         Me.Label1 = New System.Windows.Forms.Label With {.Text = "Color:", .Location = New System.Drawing.Point(8, 270), .Size = New System.Drawing.Size(44, 20)}
         Me.Txt_ColorIndex = New System.Windows.Forms.TextBox With {.Location = New System.Drawing.Point(56, 268), .Size = New System.Drawing.Size(80, 20)}
         Me.Pict_Color = New System.Windows.Forms.PictureBox With {.Location = New System.Drawing.Point(144, 266), .Size = New System.Drawing.Size(48, 24), .BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle}
-        Me.Cmd_OK = New System.Windows.Forms.Button With {.Text = "OK", .Location = New System.Drawing.Point(264, 266), .Size = New System.Drawing.Size(80, 26)}
-        Me.Cmd_Cancel = New System.Windows.Forms.Button With {.Text = "Cancel", .Location = New System.Drawing.Point(352, 266), .Size = New System.Drawing.Size(80, 26)}
+        Me.Cmd_OK = New System.Windows.Forms.Button With {.Text = "OK", .DialogResult = System.Windows.Forms.DialogResult.OK, .Location = New System.Drawing.Point(264, 266), .Size = New System.Drawing.Size(80, 26)}
+        Me.Cmd_Cancel = New System.Windows.Forms.Button With {.Text = "Cancel", .DialogResult = System.Windows.Forms.DialogResult.Cancel, .Location = New System.Drawing.Point(352, 266), .Size = New System.Drawing.Size(80, 26)}
         InitColorIndex()
         Dim i As Short
         For i = 0 To 8

@@ -21,7 +21,7 @@ Public Module WinApi
 
     Public Function FindWindow(ByVal lpClassName As String, ByVal lpWindowName As String) As Long
         For Each f As Form In Application.OpenForms
-            If f.Text = lpWindowName Then Return f.Handle.ToInt64()
+            If Not f.IsDisposed AndAlso f.Text = lpWindowName Then Return f.Handle.ToInt64()
         Next
         Return 0
     End Function

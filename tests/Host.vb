@@ -76,17 +76,21 @@ Friend Module Host
         Return texts
     End Function
 
-    ''' <summary>Runs the action, handing the dialog of type T that it shows to handle.</summary>
+    ''' <summary>Runs the action, handing the dialog of type T that it shows to handle a tick after the
+    ''' dialog is activated, as a window manager does when it comes up (Xvfb has none).</summary>
     Public Sub InDialog(Of T As Form)(ByVal handle As Action(Of T), ByVal action As Action)
+        Dim seen As T = Nothing
         WhileRunning(Sub()
                          Dim dialog As T = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(f) f.Visible)
-                         If dialog IsNot Nothing Then handle(dialog)
+                         If dialog IsNot Nothing AndAlso dialog Is seen Then handle(dialog)
+                         If dialog IsNot Nothing AndAlso dialog IsNot seen Then Raise(dialog, "Activated")
+                         seen = dialog
                      End Sub, action)
     End Sub
 
     ''' <summary>Raises a control's event as a person's action does, e.g. Click or Leave.</summary>
     Public Sub Raise(ByVal control As Control, ByVal eventName As String)
-        GetType(Control).GetMethod("On" & eventName, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(control, {EventArgs.Empty})
+        control.GetType().GetMethod("On" & eventName, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(control, {EventArgs.Empty})
     End Sub
 
     ''' <summary>A value stored under the settings key.</summary>
@@ -119,7 +123,7 @@ Friend Module Host
                      Next
                  End Using
                  Cad?.Close()
-                 Cad = New CadWindow(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Sample.drawing.txt"), SettingsKey)
+                 Cad = New CadWindow(IO.Path.Combine(IO.Path.GetDirectoryName(Reflection.Assembly.GetExecutingAssembly().Location), "Sample.drawing.txt"), SettingsKey)
                  Cad.Show()
                  Excel = New Microsoft.Office.Interop.Excel.Application()
                  Excel.Workbooks.Add()

@@ -5,6 +5,7 @@
 ' Only the members that the add-in, the host example and the tests call.
 Imports System.IO
 Imports System.Text.RegularExpressions
+Imports Microsoft.Office.Core
 
 Namespace Microsoft.Office.Interop.Excel
 
@@ -123,27 +124,14 @@ Namespace Microsoft.Office.Interop.Excel
     End Class
 
     Public Class Workbooks
-        Implements IEnumerable
+        Inherits ItemList(Of Workbook)
         Private ReadOnly App As Application
-        Friend ReadOnly List As New List(Of Workbook)
         Private Added As Integer
 
         Friend Sub New(ByVal app As Application)
+            MyBase.New(Function(w) w.Name)
             Me.App = app
         End Sub
-
-        Public ReadOnly Property Count As Integer
-            Get
-                Return List.Count
-            End Get
-        End Property
-
-        Default Public ReadOnly Property Item(ByVal Index As Object) As Workbook
-            Get
-                If TypeOf Index Is String Then Return List.Find(Function(w) w.Name = CStr(Index))
-                Return List(CInt(Index) - 1)
-            End Get
-        End Property
 
         Public Function Add() As Workbook
             Added += 1
@@ -180,10 +168,6 @@ Namespace Microsoft.Office.Interop.Excel
             wb.ActiveSheet = wb.Worksheets(1)
             App.ActiveWorkbook = wb
         End Sub
-
-        Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
-            Return List.ToArray().GetEnumerator()
-        End Function
     End Class
 
     Public Class Workbook
@@ -234,11 +218,11 @@ Namespace Microsoft.Office.Interop.Excel
     End Class
 
     Public Class Sheets
-        Implements IEnumerable
+        Inherits ItemList(Of Worksheet)
         Private ReadOnly Book As Workbook
-        Private ReadOnly List As New List(Of Worksheet)
 
         Friend Sub New(ByVal book As Workbook)
+            MyBase.New(Function(w) w.Name)
             Me.Book = book
         End Sub
 
@@ -246,23 +230,6 @@ Namespace Microsoft.Office.Interop.Excel
             Dim sh As New Worksheet(Book, Name)
             List.Add(sh)
             Return sh
-        End Function
-
-        Public ReadOnly Property Count As Integer
-            Get
-                Return List.Count
-            End Get
-        End Property
-
-        Default Public ReadOnly Property Item(ByVal Index As Object) As Worksheet
-            Get
-                If TypeOf Index Is String Then Return List.Find(Function(s) s.Name = CStr(Index))
-                Return List(CInt(Index) - 1)
-            End Get
-        End Property
-
-        Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
-            Return List.GetEnumerator()
         End Function
     End Class
 
@@ -749,13 +716,22 @@ Namespace Microsoft.Office.Interop.Excel
         End Property
     End Class
 
-    Public Class Font
-        Private ReadOnly GetP As Func(Of String, Object)
-        Private ReadOnly SetP As Action(Of String, Object)
+    ''' <summary>Format values read and written through the cells or shape that they belong to.</summary>
+    Public MustInherit Class FormatValues
+        Protected ReadOnly GetP As Func(Of String, Object)
+        Protected ReadOnly SetP As Action(Of String, Object)
 
         Friend Sub New(ByVal getP As Func(Of String, Object), ByVal setP As Action(Of String, Object))
             Me.GetP = getP
             Me.SetP = setP
+        End Sub
+    End Class
+
+    Public Class Font
+        Inherits FormatValues
+
+        Friend Sub New(ByVal getP As Func(Of String, Object), ByVal setP As Action(Of String, Object))
+            MyBase.New(getP, setP)
         End Sub
 
         Public Property Name As Object
@@ -841,12 +817,10 @@ Namespace Microsoft.Office.Interop.Excel
     End Class
 
     Public Class Interior
-        Private ReadOnly GetP As Func(Of String, Object)
-        Private ReadOnly SetP As Action(Of String, Object)
+        Inherits FormatValues
 
         Friend Sub New(ByVal getP As Func(Of String, Object), ByVal setP As Action(Of String, Object))
-            Me.GetP = getP
-            Me.SetP = setP
+            MyBase.New(getP, setP)
         End Sub
 
         Public Property Color As Object
@@ -916,13 +890,11 @@ Namespace Microsoft.Office.Interop.Excel
     End Class
 
     Public Class Border
-        Private ReadOnly GetP As Func(Of String, Object)
-        Private ReadOnly SetP As Action(Of String, Object)
+        Inherits FormatValues
         Private ReadOnly Prefix As String
 
         Friend Sub New(ByVal getP As Func(Of String, Object), ByVal setP As Action(Of String, Object), ByVal prefix As String)
-            Me.GetP = getP
-            Me.SetP = setP
+            MyBase.New(getP, setP)
             Me.Prefix = prefix
         End Sub
 
@@ -955,25 +927,14 @@ Namespace Microsoft.Office.Interop.Excel
     End Class
 
     Public Class Shapes
-        Implements IEnumerable
+        Inherits ItemList(Of Shape)
         Private ReadOnly Sheet As Worksheet
-        Friend ReadOnly List As New List(Of Shape)
         Private Added As Integer
 
         Friend Sub New(ByVal sheet As Worksheet)
+            MyBase.New(Function(s) s.Name)
             Me.Sheet = sheet
         End Sub
-
-        Public ReadOnly Property Count As Integer
-            Get
-                Return List.Count
-            End Get
-        End Property
-
-        Public Function Item(ByVal Index As Object) As Shape
-            If TypeOf Index Is String Then Return List.Find(Function(s) s.Name = CStr(Index))
-            Return List(CInt(Index) - 1)
-        End Function
 
         Friend Function Add(ByVal type As Integer, ByVal name As String, ByVal left As Single, ByVal top As Single, ByVal width As Single, ByVal height As Single) As Shape
             Added += 1
@@ -992,10 +953,6 @@ Namespace Microsoft.Office.Interop.Excel
         ''' <summary>A picture (type 13) from a file.</summary>
         Public Function AddPicture(ByVal Filename As String, ByVal LinkToFile As Boolean, ByVal SaveWithDocument As Boolean, ByVal Left As Single, ByVal Top As Single, ByVal Width As Single, ByVal Height As Single) As Shape
             Return Add(13, "Picture", Left, Top, Width, Height)
-        End Function
-
-        Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
-            Return List.ToArray().GetEnumerator()
         End Function
     End Class
 

@@ -3,6 +3,34 @@
 ' stand-in window shows them and runs Execute when a person clicks one. Only called members.
 Namespace Microsoft.Office.Core
 
+    ''' <summary>A collection counted from 1 whose items are also found by name.</summary>
+    Public MustInherit Class ItemList(Of T)
+        Implements IEnumerable
+        Friend ReadOnly List As New List(Of T)
+        Private ReadOnly NameOf_ As Func(Of T, String)
+
+        Friend Sub New(ByVal nameOf_ As Func(Of T, String))
+            Me.NameOf_ = nameOf_
+        End Sub
+
+        Public ReadOnly Property Count As Integer
+            Get
+                Return List.Count
+            End Get
+        End Property
+
+        Default Public ReadOnly Property Item(ByVal Index As Object) As T
+            Get
+                If TypeOf Index Is String Then Return List.Find(Function(x) NameOf_(x) = CStr(Index))
+                Return List(CInt(Index) - 1)
+            End Get
+        End Property
+
+        Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
+            Return List.ToArray().GetEnumerator()
+        End Function
+    End Class
+
     Public Enum MsoControlType
         msoControlButton = 1
         msoControlPopup = 10
@@ -31,10 +59,13 @@ Namespace Microsoft.Office.Core
     End Enum
 
     Public Class CommandBars
-        Implements IEnumerable
+        Inherits ItemList(Of CommandBar)
         ''' <summary>Counts every change to any bar or control, so a window can redraw when it moves.</summary>
         Public Shared Changes As Integer
-        Friend ReadOnly List As New List(Of CommandBar)
+
+        Public Sub New()
+            MyBase.New(Function(b) b.Name)
+        End Sub
 
         Public Function Add(Optional ByVal Name As Object = Nothing, Optional ByVal Position As Object = Nothing, Optional ByVal MenuBar As Object = Nothing, Optional ByVal Temporary As Object = Nothing) As CommandBar
             Dim bar As New CommandBar(Me, CStr(Name), CBool(If(MenuBar, False)))
@@ -43,22 +74,7 @@ Namespace Microsoft.Office.Core
             Return bar
         End Function
 
-        Default Public ReadOnly Property Item(ByVal Index As Object) As CommandBar
-            Get
-                If TypeOf Index Is String Then Return List.Find(Function(b) b.Name = CStr(Index))
-                Return List(CInt(Index) - 1)
-            End Get
-        End Property
 
-        Public ReadOnly Property Count As Integer
-            Get
-                Return List.Count
-            End Get
-        End Property
-
-        Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
-            Return List.ToArray().GetEnumerator()
-        End Function
     End Class
 
     Public Class CommandBar
@@ -81,8 +97,11 @@ Namespace Microsoft.Office.Core
     End Class
 
     Public Class CommandBarControls
-        Implements IEnumerable
-        Friend ReadOnly List As New List(Of CommandBarControl)
+        Inherits ItemList(Of CommandBarControl)
+
+        Public Sub New()
+            MyBase.New(Function(c) c.Caption)
+        End Sub
 
         Public Function Add(Optional ByVal Type As Object = Nothing, Optional ByVal Id As Object = Nothing, Optional ByVal Parameter As Object = Nothing, Optional ByVal Before As Object = Nothing, Optional ByVal Temporary As Object = Nothing) As CommandBarControl
             Dim ctl As CommandBarControl
@@ -97,22 +116,7 @@ Namespace Microsoft.Office.Core
             Return ctl
         End Function
 
-        Default Public ReadOnly Property Item(ByVal Index As Object) As CommandBarControl
-            Get
-                If TypeOf Index Is String Then Return List.Find(Function(c) c.Caption = CStr(Index))
-                Return List(CInt(Index) - 1)
-            End Get
-        End Property
 
-        Public ReadOnly Property Count As Integer
-            Get
-                Return List.Count
-            End Get
-        End Property
-
-        Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
-            Return List.ToArray().GetEnumerator()
-        End Function
     End Class
 
     Public MustInherit Class CommandBarControl

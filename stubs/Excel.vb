@@ -12,13 +12,11 @@ Namespace Microsoft.Office.Interop.Excel
     Public Enum XlHAlign
         xlHAlignGeneral = 1
         xlHAlignLeft = -4131
-        xlHAlignCenter = -4108
         xlHAlignRight = -4152
         xlHAlignCenterAcrossSelection = 7
     End Enum
 
     Public Enum XlOrientation
-        xlHorizontal = -4128
         xlUpward = -4171
         xlDownward = -4170
     End Enum
@@ -33,7 +31,6 @@ Namespace Microsoft.Office.Interop.Excel
     End Enum
 
     Public Enum XlPattern
-        xlPatternNone = -4142
         xlPatternSolid = 1
     End Enum
 
@@ -376,11 +373,6 @@ Namespace Microsoft.Office.Interop.Excel
             Get
                 If Kind = 1 Then Return New Range(Sheet, R1 + RowIndex - 1, C1, R1 + RowIndex - 1, C2, 1)
                 If Kind = 2 Then Return New Range(Sheet, R1, C1 + RowIndex - 1, R2, C1 + RowIndex - 1, 2)
-                If ColumnIndex Is Nothing Then
-                    Dim w As Integer = C2 - C1 + 1
-                    ColumnIndex = (RowIndex - 1) Mod w + 1
-                    RowIndex = (RowIndex - 1) \ w + 1
-                End If
                 Return New Range(Sheet, R1 + RowIndex - 1, C1 + CInt(ColumnIndex) - 1, R1 + RowIndex - 1, C1 + CInt(ColumnIndex) - 1)
             End Get
         End Property
@@ -473,13 +465,10 @@ Namespace Microsoft.Office.Interop.Excel
             End Set
         End Property
 
-        Public Property NumberFormatLocal As Object
+        Public ReadOnly Property NumberFormatLocal As Object
             Get
                 Return P("NumberFormat")
             End Get
-            Set(ByVal value As Object)
-                P("NumberFormat") = value
-            End Set
         End Property
 
         Public Property HorizontalAlignment As Object
@@ -491,40 +480,28 @@ Namespace Microsoft.Office.Interop.Excel
             End Set
         End Property
 
-        Public Property VerticalAlignment As Object
+        Public ReadOnly Property VerticalAlignment As Object
             Get
                 Return P("VerticalAlignment")
             End Get
-            Set(ByVal value As Object)
-                P("VerticalAlignment") = value
-            End Set
         End Property
 
-        Public Property Orientation As Object
+        Public ReadOnly Property Orientation As Object
             Get
                 Return P("Orientation")
             End Get
-            Set(ByVal value As Object)
-                P("Orientation") = value
-            End Set
         End Property
 
-        Public Property WrapText As Object
+        Public ReadOnly Property WrapText As Object
             Get
                 Return P("WrapText")
             End Get
-            Set(ByVal value As Object)
-                P("WrapText") = value
-            End Set
         End Property
 
-        Public Property IndentLevel As Object
+        Public ReadOnly Property IndentLevel As Object
             Get
                 Return P("IndentLevel")
             End Get
-            Set(ByVal value As Object)
-                P("IndentLevel") = value
-            End Set
         End Property
 
         Public ReadOnly Property Font As Font
@@ -734,13 +711,10 @@ Namespace Microsoft.Office.Interop.Excel
             MyBase.New(getP, setP)
         End Sub
 
-        Public Property Name As Object
+        Public ReadOnly Property Name As Object
             Get
                 Return GetP("Font.Name")
             End Get
-            Set(ByVal value As Object)
-                SetP("Font.Name", value)
-            End Set
         End Property
 
         Public Property Size As Object
@@ -752,67 +726,46 @@ Namespace Microsoft.Office.Interop.Excel
             End Set
         End Property
 
-        Public Property Color As Object
+        Public ReadOnly Property Color As Object
             Get
                 Return GetP("Font.Color")
             End Get
-            Set(ByVal value As Object)
-                SetP("Font.Color", value)
-            End Set
         End Property
 
-        Public Property Bold As Object
+        Public ReadOnly Property Bold As Object
             Get
                 Return GetP("Font.Bold")
             End Get
-            Set(ByVal value As Object)
-                SetP("Font.Bold", value)
-            End Set
         End Property
 
-        Public Property Italic As Object
+        Public ReadOnly Property Italic As Object
             Get
                 Return GetP("Font.Italic")
             End Get
-            Set(ByVal value As Object)
-                SetP("Font.Italic", value)
-            End Set
         End Property
 
-        Public Property Underline As Object
+        Public ReadOnly Property Underline As Object
             Get
                 Return GetP("Font.Underline")
             End Get
-            Set(ByVal value As Object)
-                SetP("Font.Underline", value)
-            End Set
         End Property
 
-        Public Property Strikethrough As Object
+        Public ReadOnly Property Strikethrough As Object
             Get
                 Return GetP("Font.Strikethrough")
             End Get
-            Set(ByVal value As Object)
-                SetP("Font.Strikethrough", value)
-            End Set
         End Property
 
-        Public Property Subscript As Object
+        Public ReadOnly Property Subscript As Object
             Get
                 Return GetP("Font.Subscript")
             End Get
-            Set(ByVal value As Object)
-                SetP("Font.Subscript", value)
-            End Set
         End Property
 
-        Public Property Superscript As Object
+        Public ReadOnly Property Superscript As Object
             Get
                 Return GetP("Font.Superscript")
             End Get
-            Set(ByVal value As Object)
-                SetP("Font.Superscript", value)
-            End Set
         End Property
     End Class
 
@@ -823,49 +776,34 @@ Namespace Microsoft.Office.Interop.Excel
             MyBase.New(getP, setP)
         End Sub
 
-        Public Property Color As Object
+        Public ReadOnly Property Color As Object
             Get
                 Return GetP("Interior.Color")
             End Get
-            Set(ByVal value As Object)
-                SetP("Interior.Color", value)
-            End Set
         End Property
 
-        Public Property ColorIndex As Object
+        Public ReadOnly Property ColorIndex As Object
             Get
                 Return GetP("Interior.ColorIndex")
             End Get
-            Set(ByVal value As Object)
-                SetP("Interior.ColorIndex", value)
-            End Set
         End Property
 
-        Public Property Pattern As Object
+        Public ReadOnly Property Pattern As Object
             Get
                 Return GetP("Interior.Pattern")
             End Get
-            Set(ByVal value As Object)
-                SetP("Interior.Pattern", value)
-            End Set
         End Property
 
-        Public Property PatternColor As Object
+        Public ReadOnly Property PatternColor As Object
             Get
                 Return GetP("Interior.PatternColor")
             End Get
-            Set(ByVal value As Object)
-                SetP("Interior.PatternColor", value)
-            End Set
         End Property
 
-        Public Property PatternColorIndex As Object
+        Public ReadOnly Property PatternColorIndex As Object
             Get
                 Return GetP("Interior.PatternColorIndex")
             End Get
-            Set(ByVal value As Object)
-                SetP("Interior.PatternColorIndex", value)
-            End Set
         End Property
     End Class
 
@@ -907,22 +845,16 @@ Namespace Microsoft.Office.Interop.Excel
             End Set
         End Property
 
-        Public Property Color As Object
+        Public ReadOnly Property Color As Object
             Get
                 Return GetP(Prefix & "Color")
             End Get
-            Set(ByVal value As Object)
-                SetP(Prefix & "Color", value)
-            End Set
         End Property
 
-        Public Property Weight As Object
+        Public ReadOnly Property Weight As Object
             Get
                 Return GetP(Prefix & "Weight")
             End Get
-            Set(ByVal value As Object)
-                SetP(Prefix & "Weight", value)
-            End Set
         End Property
     End Class
 
@@ -1101,11 +1033,6 @@ Namespace Microsoft.Office.Interop.Excel
             Return c
         End Function
 
-        Public ReadOnly Property Count As Integer
-            Get
-                Return Sheet.Charts.Count
-            End Get
-        End Property
     End Class
 
     Public Class ChartObject
@@ -1119,12 +1046,6 @@ Namespace Microsoft.Office.Interop.Excel
             Me.Holder = holder
             Chart = New Chart(Me)
         End Sub
-
-        Public ReadOnly Property Name As String
-            Get
-                Return Holder.Name
-            End Get
-        End Property
 
         Public ReadOnly Property Border As Border
             Get

@@ -123,7 +123,6 @@ Namespace Microsoft.Office.Core
         Friend Owner As CommandBarControls
         Private _caption As String = ""
         Private _enabled As Boolean = True
-        Public Property Tag As String = ""
 
         Public Property Caption As String
             Get

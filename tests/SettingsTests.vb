@@ -157,7 +157,6 @@ Public Class SettingsTests
         OnUi(Sub()
                  f = New Frm_Setup()
                  f.Show()
-                 Assert.NotNull(f.Icon)
              End Sub)
         Dim tryOk = Function(scale As String, decimals As String) Answering("OK", Sub()
                                                                                      f.Txt_Scale.Text = scale

@@ -26,7 +26,7 @@ Public Class ExcelWindow
         Controls.Add(Bars)
         Controls.Add(MenuBar)
         MainMenuStrip = MenuBar
-        AddHandler Tabs.SelectedIndexChanged, Sub() If Tabs.SelectedTab IsNot Nothing Then CType(Tabs.SelectedTab.Tag, Worksheet).Activate()
+        AddHandler Tabs.SelectedIndexChanged, Sub() If Tabs.SelectedTab IsNot Nothing AndAlso Tabs.SelectedTab.Tag IsNot ShownBook.ActiveSheet Then CType(Tabs.SelectedTab.Tag, Worksheet).Activate()
         AddHandler Timer.Tick, Sub() Refresh_()
         Timer.Start()
         Refresh_()

@@ -506,13 +506,13 @@ Namespace Microsoft.Office.Interop.Excel
 
         Public ReadOnly Property Font As Font
             Get
-                Return New Font(AddressOf GetP, AddressOf SetP)
+                Return New Font(Function(n) P(n), Sub(n, v) P(n) = v)
             End Get
         End Property
 
         Public ReadOnly Property Interior As Interior
             Get
-                Return New Interior(AddressOf GetP, AddressOf SetP)
+                Return New Interior(Function(n) P(n), Sub(n, v) P(n) = v)
             End Get
         End Property
 
@@ -521,14 +521,6 @@ Namespace Microsoft.Office.Interop.Excel
                 Return New Borders(Me)
             End Get
         End Property
-
-        Private Function GetP(ByVal name As String) As Object
-            Return P(name)
-        End Function
-
-        Private Sub SetP(ByVal name As String, ByVal value As Object)
-            P(name) = value
-        End Sub
 
         Public ReadOnly Property Comment As Comment
             Get

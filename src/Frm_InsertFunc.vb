@@ -11,14 +11,14 @@ Partial Friend Class Frm_InsertFunc
 			Cmb_Tag.Enabled = True
 			' Enabled boxes use the window background system colour. Disabled ones use the control
 			' face colour.
-			Cmb_Tag.BackColor = System.Drawing.ColorTranslator.FromOle(&H80000005)
+			Cmb_Tag.BackColor = System.Drawing.SystemColors.Window
 			Cmb_Value.Enabled = True
-			Cmb_Value.BackColor = System.Drawing.ColorTranslator.FromOle(&H80000005)
+			Cmb_Value.BackColor = System.Drawing.SystemColors.Window
 		Else
 			Cmb_Tag.Enabled = False
-			Cmb_Tag.BackColor = System.Drawing.ColorTranslator.FromOle(&H8000000F)
+			Cmb_Tag.BackColor = System.Drawing.SystemColors.Control
 			Cmb_Value.Enabled = False
-			Cmb_Value.BackColor = System.Drawing.ColorTranslator.FromOle(&H8000000F)
+			Cmb_Value.BackColor = System.Drawing.SystemColors.Control
 		End If
 ErrorHandle:
 	End Sub
@@ -163,9 +163,9 @@ DataErrHandler:
 		' The attribute check starts off, and the tag and value boxes are disabled to match.
 		Chk_AttrCal.CheckState = 0
 		Cmb_Tag.Enabled = False
-		Cmb_Tag.BackColor = System.Drawing.ColorTranslator.FromOle(&H8000000F)
+		Cmb_Tag.BackColor = System.Drawing.SystemColors.Control
 		Cmb_Value.Enabled = False
-		Cmb_Value.BackColor = System.Drawing.ColorTranslator.FromOle(&H8000000F)
+		Cmb_Value.BackColor = System.Drawing.SystemColors.Control
 		
 		' This must run before LoadFormulaInfo: it raises Opt_Block_CheckedChanged to set the
 		' default enable state, which a parsed Area or Length note may then override.
@@ -203,26 +203,26 @@ ErrorHandle:
 		If Opt_Area_Bln Then
 			If Opt_Area.Checked Then
 				Cmb_Block.Enabled = False
-				Cmb_Block.BackColor = System.Drawing.ColorTranslator.FromOle(&H8000000F)
+				Cmb_Block.BackColor = System.Drawing.SystemColors.Control
 				Cmb_Func.Enabled = False
-				Cmb_Func.BackColor = System.Drawing.ColorTranslator.FromOle(&H8000000F)
+				Cmb_Func.BackColor = System.Drawing.SystemColors.Control
 				Chk_AttrCal.Enabled = False
 				Cmb_Tag.Enabled = False
-				Cmb_Tag.BackColor = System.Drawing.ColorTranslator.FromOle(&H8000000F)
+				Cmb_Tag.BackColor = System.Drawing.SystemColors.Control
 				Cmb_Value.Enabled = False
-				Cmb_Value.BackColor = System.Drawing.ColorTranslator.FromOle(&H8000000F)
+				Cmb_Value.BackColor = System.Drawing.SystemColors.Control
 				Cmb_AEntity.Enabled = True
-				Cmb_AEntity.BackColor = System.Drawing.ColorTranslator.FromOle(&H80000005)
+				Cmb_AEntity.BackColor = System.Drawing.SystemColors.Window
 				Cmb_ALayer.Enabled = True
-				Cmb_ALayer.BackColor = System.Drawing.ColorTranslator.FromOle(&H80000005)
+				Cmb_ALayer.BackColor = System.Drawing.SystemColors.Window
 				Cmb_LEntity.Enabled = False
-				Cmb_LEntity.BackColor = System.Drawing.ColorTranslator.FromOle(&H8000000F)
+				Cmb_LEntity.BackColor = System.Drawing.SystemColors.Control
 				Cmb_LLayer.Enabled = False
-				Cmb_LLayer.BackColor = System.Drawing.ColorTranslator.FromOle(&H8000000F)
+				Cmb_LLayer.BackColor = System.Drawing.SystemColors.Control
 				Txt_AFactor.Enabled = True
-				Txt_AFactor.BackColor = System.Drawing.ColorTranslator.FromOle(&H80000005)
+				Txt_AFactor.BackColor = System.Drawing.SystemColors.Window
 				Txt_LFactor.Enabled = False
-				Txt_LFactor.BackColor = System.Drawing.ColorTranslator.FromOle(&H8000000F)
+				Txt_LFactor.BackColor = System.Drawing.SystemColors.Control
 			End If
 		End If
 	End Sub
@@ -233,33 +233,33 @@ ErrorHandle:
 		If Opt_Block_Bln Then
 			If Opt_Block.Checked Then
 				Cmb_Block.Enabled = True
-				Cmb_Block.BackColor = System.Drawing.ColorTranslator.FromOle(&H80000005)
+				Cmb_Block.BackColor = System.Drawing.SystemColors.Window
 				Cmb_Func.Enabled = True
-				Cmb_Func.BackColor = System.Drawing.ColorTranslator.FromOle(&H80000005)
+				Cmb_Func.BackColor = System.Drawing.SystemColors.Window
 				Chk_AttrCal.Enabled = True
 				If Chk_AttrCal.CheckState = 1 Then
 					Cmb_Tag.Enabled = True
-					Cmb_Tag.BackColor = System.Drawing.ColorTranslator.FromOle(&H80000005)
+					Cmb_Tag.BackColor = System.Drawing.SystemColors.Window
 					Cmb_Value.Enabled = True
-					Cmb_Value.BackColor = System.Drawing.ColorTranslator.FromOle(&H80000005)
+					Cmb_Value.BackColor = System.Drawing.SystemColors.Window
 				Else
 					Cmb_Tag.Enabled = False
-					Cmb_Tag.BackColor = System.Drawing.ColorTranslator.FromOle(&H8000000F)
+					Cmb_Tag.BackColor = System.Drawing.SystemColors.Control
 					Cmb_Value.Enabled = False
-					Cmb_Value.BackColor = System.Drawing.ColorTranslator.FromOle(&H8000000F)
+					Cmb_Value.BackColor = System.Drawing.SystemColors.Control
 				End If
 				Cmb_AEntity.Enabled = False
-				Cmb_AEntity.BackColor = System.Drawing.ColorTranslator.FromOle(&H8000000F)
+				Cmb_AEntity.BackColor = System.Drawing.SystemColors.Control
 				Cmb_ALayer.Enabled = False
-				Cmb_ALayer.BackColor = System.Drawing.ColorTranslator.FromOle(&H8000000F)
+				Cmb_ALayer.BackColor = System.Drawing.SystemColors.Control
 				Cmb_LEntity.Enabled = False
-				Cmb_LEntity.BackColor = System.Drawing.ColorTranslator.FromOle(&H8000000F)
+				Cmb_LEntity.BackColor = System.Drawing.SystemColors.Control
 				Cmb_LLayer.Enabled = False
-				Cmb_LLayer.BackColor = System.Drawing.ColorTranslator.FromOle(&H8000000F)
+				Cmb_LLayer.BackColor = System.Drawing.SystemColors.Control
 				Txt_AFactor.Enabled = False
-				Txt_AFactor.BackColor = System.Drawing.ColorTranslator.FromOle(&H8000000F)
+				Txt_AFactor.BackColor = System.Drawing.SystemColors.Control
 				Txt_LFactor.Enabled = False
-				Txt_LFactor.BackColor = System.Drawing.ColorTranslator.FromOle(&H8000000F)
+				Txt_LFactor.BackColor = System.Drawing.SystemColors.Control
 			End If
 		End If
 	End Sub
@@ -270,26 +270,26 @@ ErrorHandle:
 		If Opt_Length_Bln Then
 			If Opt_Length.Checked Then
 				Cmb_Block.Enabled = False
-				Cmb_Block.BackColor = System.Drawing.ColorTranslator.FromOle(&H8000000F)
+				Cmb_Block.BackColor = System.Drawing.SystemColors.Control
 				Cmb_Func.Enabled = False
-				Cmb_Func.BackColor = System.Drawing.ColorTranslator.FromOle(&H8000000F)
+				Cmb_Func.BackColor = System.Drawing.SystemColors.Control
 				Chk_AttrCal.Enabled = False
 				Cmb_Tag.Enabled = False
-				Cmb_Tag.BackColor = System.Drawing.ColorTranslator.FromOle(&H8000000F)
+				Cmb_Tag.BackColor = System.Drawing.SystemColors.Control
 				Cmb_Value.Enabled = False
-				Cmb_Value.BackColor = System.Drawing.ColorTranslator.FromOle(&H8000000F)
+				Cmb_Value.BackColor = System.Drawing.SystemColors.Control
 				Cmb_AEntity.Enabled = False
-				Cmb_AEntity.BackColor = System.Drawing.ColorTranslator.FromOle(&H8000000F)
+				Cmb_AEntity.BackColor = System.Drawing.SystemColors.Control
 				Cmb_ALayer.Enabled = False
-				Cmb_ALayer.BackColor = System.Drawing.ColorTranslator.FromOle(&H8000000F)
+				Cmb_ALayer.BackColor = System.Drawing.SystemColors.Control
 				Cmb_LEntity.Enabled = True
-				Cmb_LEntity.BackColor = System.Drawing.ColorTranslator.FromOle(&H80000005)
+				Cmb_LEntity.BackColor = System.Drawing.SystemColors.Window
 				Cmb_LLayer.Enabled = True
-				Cmb_LLayer.BackColor = System.Drawing.ColorTranslator.FromOle(&H80000005)
+				Cmb_LLayer.BackColor = System.Drawing.SystemColors.Window
 				Txt_AFactor.Enabled = False
-				Txt_AFactor.BackColor = System.Drawing.ColorTranslator.FromOle(&H8000000F)
+				Txt_AFactor.BackColor = System.Drawing.SystemColors.Control
 				Txt_LFactor.Enabled = True
-				Txt_LFactor.BackColor = System.Drawing.ColorTranslator.FromOle(&H80000005)
+				Txt_LFactor.BackColor = System.Drawing.SystemColors.Window
 			End If
 		End If
 	End Sub
@@ -432,9 +432,9 @@ ErrorHandle:
 		If (StrComp(VB.Left(Formula_Str, Len("AttCount(")), "AttCount(", CompareMethod.Text) = 0) Then
 			If AttFormulaParse(Formula_Str, Block_Str, Func_Str, Tag_Str, Value_Str) Then
 				Cmb_Tag.Enabled = True
-				Cmb_Tag.BackColor = System.Drawing.ColorTranslator.FromOle(&H80000005)
+				Cmb_Tag.BackColor = System.Drawing.SystemColors.Window
 				Cmb_Value.Enabled = True
-				Cmb_Value.BackColor = System.Drawing.ColorTranslator.FromOle(&H80000005)
+				Cmb_Value.BackColor = System.Drawing.SystemColors.Window
 				Cmb_Block.Text = Block_Str
 				Cmb_Func.Text = Func_Str
 				Cmb_Tag.Items.Clear()

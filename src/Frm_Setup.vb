@@ -351,7 +351,7 @@ Private Sub Opt_LineClrByAcad_CheckedChanged(ByVal eventSender As System.Object,
         Txt_LineClrIndex.Enabled = True
         ' &H80000005 is the OLE system window colour. The By Excel and By Layer handlers use
         ' &H8000000F, the button face colour, to make the box look disabled.
-        Txt_LineClrIndex.BackColor = System.Drawing.ColorTranslator.FromOle(&H80000005)
+        Txt_LineClrIndex.BackColor = System.Drawing.SystemColors.Window
         Cmd_LineClr.Enabled = True
         LineColorOpt = 2
     End If
@@ -360,7 +360,7 @@ End Sub
 Private Sub Opt_LineClrByExcel_CheckedChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Opt_LineClrByExcel.CheckedChanged
     If CBool(eventSender.Checked) Then
         Txt_LineClrIndex.Enabled = False
-        Txt_LineClrIndex.BackColor = System.Drawing.ColorTranslator.FromOle(&H8000000F)
+        Txt_LineClrIndex.BackColor = System.Drawing.SystemColors.Control
         Cmd_LineClr.Enabled = False
         LineColorOpt = 1
     End If
@@ -369,7 +369,7 @@ End Sub
 Private Sub Opt_LineClrByLayer_CheckedChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Opt_LineClrByLayer.CheckedChanged
     If CBool(eventSender.Checked) Then
         Txt_LineClrIndex.Enabled = False
-        Txt_LineClrIndex.BackColor = System.Drawing.ColorTranslator.FromOle(&H8000000F)
+        Txt_LineClrIndex.BackColor = System.Drawing.SystemColors.Control
         Cmd_LineClr.Enabled = False
         LineColorOpt = 0
     End If
@@ -378,7 +378,7 @@ End Sub
 Private Sub Opt_TxtClrByAcad_CheckedChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Opt_TxtClrByAcad.CheckedChanged
     If CBool(eventSender.Checked) Then
         Txt_TxtClrIndex.Enabled = True
-        Txt_TxtClrIndex.BackColor = System.Drawing.ColorTranslator.FromOle(&H80000005)
+        Txt_TxtClrIndex.BackColor = System.Drawing.SystemColors.Window
         Cmd_TxtClr.Enabled = True
         TextColorOpt = 2
     End If
@@ -387,7 +387,7 @@ End Sub
 Private Sub Opt_TxtClrByExcel_CheckedChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Opt_TxtClrByExcel.CheckedChanged
     If CBool(eventSender.Checked) Then
         Txt_TxtClrIndex.Enabled = False
-        Txt_TxtClrIndex.BackColor = System.Drawing.ColorTranslator.FromOle(&H8000000F)
+        Txt_TxtClrIndex.BackColor = System.Drawing.SystemColors.Control
         Cmd_TxtClr.Enabled = False
         TextColorOpt = 1
     End If
@@ -396,7 +396,7 @@ End Sub
 Private Sub Opt_TxtClrByLayer_CheckedChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Opt_TxtClrByLayer.CheckedChanged
     If CBool(eventSender.Checked) Then
         Txt_TxtClrIndex.Enabled = False
-        Txt_TxtClrIndex.BackColor = System.Drawing.ColorTranslator.FromOle(&H8000000F)
+        Txt_TxtClrIndex.BackColor = System.Drawing.SystemColors.Control
         Cmd_TxtClr.Enabled = False
         TextColorOpt = 0
     End If

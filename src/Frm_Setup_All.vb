@@ -373,7 +373,7 @@ ByException:
     Private Sub Opt_LineClrByLayer_CheckedChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Opt_LineClrByLayer.CheckedChanged
         If eventSender.Checked Then
             Txt_LineClrIndex.Enabled = False
-            Txt_LineClrIndex.BackColor = System.Drawing.ColorTranslator.FromOle(-2147483633)
+            Txt_LineClrIndex.BackColor = System.Drawing.SystemColors.Control
             Cmd_LineClr.Enabled = False
             LineColorOpt = 0
         End If
@@ -383,7 +383,7 @@ ByException:
     Private Sub Opt_LineClrByExcel_CheckedChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Opt_LineClrByExcel.CheckedChanged
         If eventSender.Checked Then
             Txt_LineClrIndex.Enabled = False
-            Txt_LineClrIndex.BackColor = System.Drawing.ColorTranslator.FromOle(-2147483633)
+            Txt_LineClrIndex.BackColor = System.Drawing.SystemColors.Control
             Cmd_LineClr.Enabled = False
             LineColorOpt = 1
         End If
@@ -393,7 +393,7 @@ ByException:
     Private Sub Opt_LineClrByAcad_CheckedChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Opt_LineClrByAcad.CheckedChanged
         If eventSender.Checked Then
             Txt_LineClrIndex.Enabled = True
-            Txt_LineClrIndex.BackColor = System.Drawing.ColorTranslator.FromOle(-2147483643)
+            Txt_LineClrIndex.BackColor = System.Drawing.SystemColors.Window
             Cmd_LineClr.Enabled = True
             LineColorOpt = 2
         End If
@@ -403,7 +403,7 @@ ByException:
     Private Sub Opt_LineClrByLineWeight_Click()
 
         Txt_LineClrIndex.Enabled = True
-        Txt_LineClrIndex.BackColor = System.Drawing.ColorTranslator.FromOle(-2147483633)
+        Txt_LineClrIndex.BackColor = System.Drawing.SystemColors.Control
         Cmd_LineClr.Enabled = False
         LineColorOpt = 3
     End Sub
@@ -413,7 +413,7 @@ ByException:
         If eventSender.Checked Then
             Txt_TxtClrIndex.Enabled = False
 
-            Txt_TxtClrIndex.BackColor = System.Drawing.ColorTranslator.FromOle(-2147483633)
+            Txt_TxtClrIndex.BackColor = System.Drawing.SystemColors.Control
 
             Cmd_TxtClr.Enabled = False
             TextColorOpt = 0
@@ -426,7 +426,7 @@ ByException:
         If eventSender.Checked Then
             Txt_TxtClrIndex.Enabled = False
 
-            Txt_TxtClrIndex.BackColor = System.Drawing.ColorTranslator.FromOle(-2147483633)
+            Txt_TxtClrIndex.BackColor = System.Drawing.SystemColors.Control
             Cmd_TxtClr.Enabled = False
             TextColorOpt = 1
 
@@ -438,7 +438,7 @@ ByException:
         If eventSender.Checked Then
             Txt_TxtClrIndex.Enabled = True
 
-            Txt_TxtClrIndex.BackColor = System.Drawing.ColorTranslator.FromOle(-2147483643)
+            Txt_TxtClrIndex.BackColor = System.Drawing.SystemColors.Window
             Cmd_TxtClr.Enabled = True
             TextColorOpt = 2
 
@@ -450,7 +450,7 @@ ByException:
 
         Txt_TxtClrIndex.Enabled = False
 
-        Txt_TxtClrIndex.BackColor = System.Drawing.ColorTranslator.FromOle(-2147483633)
+        Txt_TxtClrIndex.BackColor = System.Drawing.SystemColors.Control
         Cmd_TxtClr.Enabled = False
         TextColorOpt = 3
 

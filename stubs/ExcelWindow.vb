@@ -98,6 +98,8 @@ Public Class ExcelWindow
     End Sub
 
     Private Sub ShowBook()
+        ' Mono would move the focus from a removed grid to the tab control, failing with no page left.
+        Tabs.Focus()
         Tabs.TabPages.Clear()
         If ShownBook Is Nothing Then Return
         For Each sheet As Worksheet In ShownBook.Worksheets

@@ -20,9 +20,10 @@ Imports Microsoft.Office.Interop
 
 
         For Each CurCell In XlsApp.ActiveSheet.UsedRange
-            ' Reset for each cell: a cell with no comment raises an error that is skipped, so this
-            ' keeps the previous cell's function from being reused.
+            ' Reset for each cell: a cell with no comment, or a query, raises an error that is
+            ' skipped, so this keeps the previous cell's function and result from being reused.
             Str_Function = ""
+            B_HasFunction = False
             Str_Function = CurCell.Comment.Text
             If IsRightFunction(Str_Function) = True Then
                 m_Frm_Msg.Txt_Function.Text = Str_Function

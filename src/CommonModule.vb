@@ -725,6 +725,9 @@ Module CommonModule
         pCell.font.bBold = False
         pCell.font.bItalic = False
         pCell.font.lUnderline = 0
+        pCell.font.Strikethrough = False
+        pCell.font.Subscript = False
+        pCell.font.Superscript = False
         pCell.font.dbHeight = 0
         pCell.font.lColor = 0
         pCell.font.szTypeface = "Arial"
@@ -781,6 +784,7 @@ Module CommonModule
                     If Err.LastDllError = 8 Then
                         MsgBox("Out of memory")
                     End If
+                    CloseHandle(MapHandle)
                     CreateMap = 0
                 Else
                     CreateMap = 1
@@ -788,6 +792,7 @@ Module CommonModule
                 End If
             End If
         Else
+            CloseHandle(MapHandle)
             MsgBox("Share memory has not been Initialized!")
         End If
     End Function
@@ -1046,6 +1051,7 @@ Module CommonModule
         m_Frm_Prog.ProgressBar.Minimum = 1
         ' Minimum 1 and one step per cell, so the value never passes Maximum = cells + 1.
         m_Frm_Prog.ProgressBar.Maximum = curRange.Columns.Count * curRange.Rows.Count + 1
+        m_Frm_Prog.ProgressBar.Value = 1
         m_Frm_Prog.Lbl_RC.Text = curRange.Rows.Count & "  X " & curRange.Columns.Count
         m_Frm_Prog.Lbl_RC.Refresh()
         Application.DoEvents()
@@ -1611,6 +1617,7 @@ Module CommonModule
         ' Shapes follow the last cell record.
         WriteShapes(CurSheet, MapSharedMemFilePos, S_Shape)
         oXL.XlsApp.ScreenUpdating = True
+        oXL.XlsApp.DisplayStatusBar = ViewState
         ' The font list is passed through Txt_Function; the reply is not used.
         m_Frm_Msg.Txt_Function.Text = fontsName
         Dim bResult = QueryResult(WM_USEFONTS,-1)
@@ -1619,7 +1626,7 @@ Module CommonModule
         UnmapViewOfFile(MapAddress)
         CloseHandle(MapHandle)
 
-        m_Frm_Prog.Close()
+        m_Frm_Prog.Hide()
         y = 0
         cellRange = Nothing
         curRange = Nothing

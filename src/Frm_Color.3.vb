@@ -283,8 +283,8 @@ ErrorHandler:
     End Sub
 
     ''' <summary>
-    ''' Restores the text captured at activation, then hides rather than closes, so the caller can
-    ''' still read the field.
+    ''' Restores the text captured at the first activation, then hides rather than closes, so the
+    ''' caller can still read the field.
     ''' </summary>
     Private Sub Cmd_Cancel_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Cmd_Cancel.Click
         On Error GoTo Cmd_Cancel_Click_error
@@ -310,10 +310,12 @@ Cmd_OK_Click_error:
     End Sub
 
     ''' <summary>
-    ''' Runs on every activation, not just the first, so the preview and the saved cancel value are
-    ''' refreshed each time the dialog regains focus.
+    ''' Runs on every activation, not just the first, so the preview is refreshed each time the
+    ''' dialog regains focus; the cancel value is saved on the first activation only.
     ''' </summary>
     Private Sub Frm_Color_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Me.Activated
+        ' Text that is neither a name nor a Short leaves nColor at 0, so the preview stays as it was.
+        On Error Resume Next
         Dim szColor As String
         Dim nColor As Short
 
@@ -348,7 +350,7 @@ Cmd_OK_Click_error:
             End If
         End If
         ' Saved after the preview update, and regardless of whether the text matched a color.
-        szOrgColorIndex = Txt_ColorIndex.Text
+        If szOrgColorIndex Is Nothing Then szOrgColorIndex = Txt_ColorIndex.Text
 
     End Sub
 

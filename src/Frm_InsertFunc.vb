@@ -303,7 +303,7 @@ ErrorHandle:
 			Exit Function
 		End If
 		
-		If Cmb_Block.SelectedIndex = -1 Then
+		If Cmb_Block.SelectedIndex = -1 Or Cmb_Func.SelectedIndex = -1 Then
 			MsgBox("Please select function.", MsgBoxStyle.Information, "AutoXlsTable")
 			Exit Function
 		End If
@@ -356,7 +356,7 @@ ErrorHandle:
 			Exit Function
 		End If
 		
-		If Cmb_AEntity.SelectedIndex = -1 Then
+		If Cmb_AEntity.SelectedIndex = -1 Or Cmb_ALayer.SelectedIndex = -1 Then
 			MsgBox("The entity and layer can't be empty.", MsgBoxStyle.Information, "AutoXlsTable")
 			Exit Function
 		End If
@@ -387,7 +387,7 @@ ErrorHandle:
 			Exit Function
 		End If
 		
-		If Cmb_LEntity.SelectedIndex = -1 Then
+		If Cmb_LEntity.SelectedIndex = -1 Or Cmb_LLayer.SelectedIndex = -1 Then
 			MsgBox("The entity and layer can't be empty.", MsgBoxStyle.Information, "AutoXlsTable")
 			Exit Function
 		End If
@@ -479,10 +479,12 @@ ErrorHandle:
 
 
     ''' <summary>
-    ''' Closing is cancelled and the form hidden, so this instance and its control state survive.
-    ''' Load, and the cell-note read inside it, runs only on the first show.
+    ''' Closing by the user is cancelled and the form hidden, so this instance and its control state
+    ''' survive; an exit or shutdown closes it. Load, and the cell-note read inside it, runs only on
+    ''' the first show.
     ''' </summary>
     Private Sub Frm_InsertFunc_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
+        If e.CloseReason <> CloseReason.UserClosing Then Exit Sub
         e.Cancel = True
         Me.Hide()
     End Sub

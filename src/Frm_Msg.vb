@@ -88,6 +88,9 @@ Errors_Occur:
 
         On Error Resume Next
 
+        ' Clearing re-fires this handler with empty text, which adds nothing.
+        If Txt_List.Text = "" Then Exit Sub
+
         List_Result.Items.Add(Txt_List.Text)
 
         Txt_List.Text = ""

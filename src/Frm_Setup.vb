@@ -27,6 +27,7 @@ Private Sub Cmd_LineClr_Click(ByVal eventSender As System.Object, ByVal eventArg
     MFrm_Color.ShowDialog()
     Txt_LineClrIndex.Text = MFrm_Color.Txt_ColorIndex.Text
     MFrm_Color.Close()
+    MFrm_Color.Dispose()
     Exit Sub
 MError:
 End Sub
@@ -198,6 +199,7 @@ Private Sub Cmd_TxtClr_Click(ByVal eventSender As System.Object, ByVal eventArgs
     MFrm_Color.ShowDialog()
     Txt_TxtClrIndex.Text = MFrm_Color.Txt_ColorIndex.Text
     MFrm_Color.Close()
+    MFrm_Color.Dispose()
     Exit Sub
 MError:
 End Sub

@@ -11,8 +11,8 @@ Friend Class Frm_Setup_All
 
     ''' <summary>
     ''' Turns a saved index into the text shown in a colour box. Only 1 to 7 become names; any other
-    ''' number returns ColorTxt as passed in. Text that CShort rejects lands in ByInteger1 and
-    ''' returns "". That includes the single space written for a blank entry.
+    ''' number is returned as saved. Text that CShort rejects lands in ByInteger1 and returns "".
+    ''' That includes the single space written for a blank entry.
     ''' </summary>
     Function SetColor(ByRef ColorTxt As String, ByRef lpData As String)
         On Error GoTo ByInteger1
@@ -32,6 +32,8 @@ Friend Class Frm_Setup_All
                 ColorTxt = ("magenta")
             Case 7
                 ColorTxt = ("white")
+            Case Else
+                ColorTxt = Trim$(lpData)
         End Select
 
         SetColor = ColorTxt
@@ -147,6 +149,7 @@ ByInteger1:
         Txt_LineClrIndex.Text = frm.Txt_ColorIndex.Text
 
         frm.Close()
+        frm.Dispose()
 
 ByException:
     End Sub
@@ -331,19 +334,23 @@ ErrHandle:
         Dim frm As New Frm_Color()
 
         'Set color index
-        If Not IsNumeric(Txt_TxtClrIndex.Text) Then
-            Txt_TxtClrIndex.Text = ""
-            MsgBox("The color index of text is invalid.", MsgBoxStyle.Critical, "AutoXlsTable")
-            Exit Sub
-        End If
+        ' A colour name such as "red", as shown by SetColor, goes to the picker as it is.
+        If Array.IndexOf({"red", "yellow", "green", "cyan", "blue", "magenta", "white"}, VB6.Format(Trim$(Txt_TxtClrIndex.Text), "<")) < 0 Then
+            If Not IsNumeric(Txt_TxtClrIndex.Text) Then
+                Txt_TxtClrIndex.Text = ""
+                frm.Dispose()
+                MsgBox("The color index of text is invalid.", MsgBoxStyle.Critical, "AutoXlsTable")
+                Exit Sub
+            End If
 
 
-        ' This check takes only numbers from 1 to 256. A colour name such as "red", as shown by
-        ' SetColor, is cleared here before the picker opens.
-        If CShort(Txt_TxtClrIndex.Text) <= 0 Or CShort(Txt_TxtClrIndex.Text) > 256 Then
-            Txt_TxtClrIndex.Text = ""
-            MsgBox("The color index of text is invalid.", MsgBoxStyle.Critical, "AutoXlsTable")
-            Exit Sub
+            ' This check takes only numbers from 1 to 256.
+            If CShort(Txt_TxtClrIndex.Text) <= 0 Or CShort(Txt_TxtClrIndex.Text) > 256 Then
+                Txt_TxtClrIndex.Text = ""
+                frm.Dispose()
+                MsgBox("The color index of text is invalid.", MsgBoxStyle.Critical, "AutoXlsTable")
+                Exit Sub
+            End If
         End If
 
         frm.Txt_ColorIndex.Text = Txt_TxtClrIndex.Text
@@ -352,6 +359,7 @@ ErrHandle:
         Txt_TxtClrIndex.Text = frm.Txt_ColorIndex.Text
 
         frm.Close()
+        frm.Dispose()
 
 ByException:
     End Sub
@@ -1072,9 +1080,10 @@ ErrHandle:
     End Sub
 
     Private Sub Frm_Setup_All_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
-        ' Closing only hides the form, so this instance and its control values survive. Load runs
-        ' only on first display, so edits left here, including cancelled ones, reappear if the
-        ' same instance is shown again.
+        ' Closing by the user only hides the form, so this instance and its control values survive.
+        ' Load runs only on first display, so edits left here, including cancelled ones, reappear
+        ' if the same instance is shown again. An exit or shutdown closes it.
+        If e.CloseReason <> CloseReason.UserClosing Then Exit Sub
         e.Cancel = True
         Me.Hide()
     End Sub

@@ -38,6 +38,11 @@ Friend Class Frm_WidthAndHeight
         End If
         oXL.XlsApp.Selection.RowHeight = Val(Txt_ExcelHeight.Text)
         oXL.XlsApp.Selection.ColumnWidth = Val(Txt_ExcelWidth.Text)
+        ' A size that Excel refuses, or no selection, keeps the dialog open and saves nothing.
+        If Err.Number <> 0 Then
+            MsgBox(Err.Description, MsgBoxStyle.Critical, "AutoXlsTable")
+            Exit Sub
+        End If
 
         retval = 1
         key = InstallRegPathSetupKey
@@ -71,7 +76,7 @@ Friend Class Frm_WidthAndHeight
 
             ' The query resets the size to the number of bytes read. If the value is missing,
             ' neither option is changed.
-            If lDataBufferSize > 0 Then
+            If retval = 0 And lDataBufferSize > 0 Then
                 SizeType = Strings.Left(strBuffer, lDataBufferSize)
                 If StrComp(SizeType, "0", CompareMethod.Text) = 0 Then
                     Opt_Excel.Checked = True
@@ -125,8 +130,8 @@ ErrHand:
 	Private Sub Txt_CADHeight_TextChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Txt_CADHeight.TextChanged
         On Error GoTo ErrHand
         ' Heights are the same number in both units. Each TextChanged handler rewrites the other
-        ' box, so text that Val trims, such as "2a", is replaced by "2" in the box being typed in.
-        Txt_ExcelHeight.Text = CStr(Val(Txt_CADHeight.Text))
+        ' box only when its number differs, so the box being typed in keeps "2." or "" as typed.
+        If Val(Txt_ExcelHeight.Text) <> Val(Txt_CADHeight.Text) Then Txt_ExcelHeight.Text = CStr(Val(Txt_CADHeight.Text))
 ErrHand:
     End Sub
     Private Sub Txt_CADHeight_Enter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Txt_CADHeight.Enter
@@ -169,7 +174,7 @@ ErrHand:
 
     Private Sub Txt_ExcelHeight_TextChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Txt_ExcelHeight.TextChanged
         On Error Resume Next
-        Txt_CADHeight.Text = CStr(Val(Txt_ExcelHeight.Text))
+        If Val(Txt_CADHeight.Text) <> Val(Txt_ExcelHeight.Text) Then Txt_CADHeight.Text = CStr(Val(Txt_ExcelHeight.Text))
     End Sub
     Private Sub Txt_ExcelHeight_Enter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Txt_ExcelHeight.Enter
         On Error GoTo ErrHand
@@ -212,8 +217,9 @@ ErrHand:
     End Sub
     
     Private Sub Frm_WidthAndHeight_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
-        ' The close is cancelled and the form is only hidden, so the same instance and its entries
-        ' are kept for the next time it is shown.
+        ' A close by the user is cancelled and the form is only hidden, so the same instance and its
+        ' entries are kept for the next time it is shown. An exit or shutdown closes it.
+        If e.CloseReason <> CloseReason.UserClosing Then Exit Sub
         e.Cancel = True
         Me.Hide()
     End Sub

@@ -37,6 +37,7 @@ Public Class FunctionTests
     Public Sub AttCountTakesItsValueFromTheListThatTheCadSideFills()
         Connect()
         Dim values As String() = Nothing
+        Dim results As String() = Nothing
         InsertOn("C3", Sub(f)
                            Pick(f.Cmb_Block, "DOOR")
                            Pick(f.Cmb_Func, "A-DOOR")
@@ -45,9 +46,11 @@ Public Class FunctionTests
                            Pick(f.Cmb_Tag, "TYPE")
                            f.Cmb_Value.DroppedDown = True
                            values = f.Cmb_Value.Items.Cast(Of String)().ToArray()
+                           results = m_Frm_Msg.List_Result.Items.Cast(Of String)().ToArray()
                            Pick(f.Cmb_Value, "D1")
                        End Sub)
         Assert.Equal({"D1", "D2"}, values)
+        Assert.Equal(values, results)
         AssertFunction("C3", "AttCount(DOOR,A-DOOR,TYPE,D1)", 2)
     End Sub
 
@@ -95,6 +98,7 @@ Public Class FunctionTests
         Assert.Equal({XlsTable_Addin_Error14}, InsertOn("D4", Sub(f)
                                                                  f.Opt_Length.Checked = True
                                                                  Pick(f.Cmb_LEntity, "LINE")
+                                                                 Pick(f.Cmb_LLayer, "A-WALL")
                                                                  f.Txt_LFactor.Text = "two"
                                                              End Sub))
         Assert.Equal({XlsTable_Addin_Error12}, InsertOn("D4", Sub(f)

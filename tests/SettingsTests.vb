@@ -30,12 +30,12 @@ Public Class SettingsTests
 
     <Fact>
     Public Sub DefaultResetsTheControlsAndCancelStoresNothing()
-        Connect("BScaleCAD", "5", "LayerLine", "Walls")
+        Connect("BScaleCAD", "5", "LayerLine", "Walls", "TextClrIndex", "30")
         Dim f As Frm_Setup_All = Nothing
         OnUi(Sub()
                  Command("Setup")
                  f = m_Frm_Setup_All
-                 Assert.Equal({"5", "Walls"}, {f.Txt_Scale_CAD.Text, f.Txt_LayerLine.Text})
+                 Assert.Equal({"5", "Walls", "30"}, {f.Txt_Scale_CAD.Text, f.Txt_LayerLine.Text, f.Txt_TxtClrIndex.Text})
              End Sub)
         Answering("Yes", Sub() f.Default_Renamed.PerformClick())
         OnUi(Sub()
@@ -93,6 +93,17 @@ Public Class SettingsTests
                                    f.Cmd_Cancel.PerformClick()
                                End Sub, Sub() m_Frm_Setup_All.Cmd_LineClr.PerformClick())
         OnUi(Sub() Assert.Equal("7", m_Frm_Setup_All.Txt_LineClrIndex.Text))
+        ' A colour name as the load shows it, and text that names no colour, open the picker as they are.
+        OnUi(Sub()
+                 m_Frm_Setup_All.Txt_TxtClrIndex.Text = "red"
+                 m_Frm_Setup_All.Txt_LineClrIndex.Text = "dark"
+             End Sub)
+        Dim said = Answering("OK", Sub()
+                                       InDialog(Of Frm_Color)(Sub(f) f.Cmd_Cancel.PerformClick(), Sub() m_Frm_Setup_All.Cmd_TxtClr.PerformClick())
+                                       InDialog(Of Frm_Color)(Sub(f) f.Cmd_Cancel.PerformClick(), Sub() m_Frm_Setup_All.Cmd_LineClr.PerformClick())
+                                   End Sub)
+        Assert.Empty(said)
+        OnUi(Sub() Assert.Equal({"red", "dark"}, {m_Frm_Setup_All.Txt_TxtClrIndex.Text, m_Frm_Setup_All.Txt_LineClrIndex.Text}))
     End Sub
 
     <Fact>
@@ -109,6 +120,11 @@ Public Class SettingsTests
                  f.Opt_CAD.Checked = True
                  f.Txt_CADWidth.Text = "30"
                  Raise(f.Txt_CADWidth, "Leave")
+                 ' Each box keeps a height as typed, digit by digit or cleared.
+                 f.Txt_CADHeight.Text = "1."
+                 Assert.Equal({"1.", "1"}, {f.Txt_CADHeight.Text, f.Txt_ExcelHeight.Text})
+                 f.Txt_CADHeight.Text = ""
+                 Assert.Equal({"", "0"}, {f.Txt_CADHeight.Text, f.Txt_ExcelHeight.Text})
                  f.Txt_CADHeight.Text = "20"
                  Assert.Equal({"4.37", "20"}, {f.Txt_ExcelWidth.Text, f.Txt_ExcelHeight.Text})
                  f.Cmd_Ok.PerformClick()

@@ -28,7 +28,7 @@ Imports Microsoft.Office.Interop
             If IsRightFunction(Str_Function) = True Then
                 m_Frm_Msg.Txt_Function.Text = Str_Function
 
-                B_HasFunction = QueryResult(1225, -1)
+                B_HasFunction = QueryResult(WM_QUERYVALUE, -1)
                 If B_HasFunction = True Then
                     If IsNumeric(m_Frm_Msg.Txt_Result.Text) Then
                         CurCell.Value = m_Frm_Msg.Txt_Result.Text

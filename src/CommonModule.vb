@@ -1584,12 +1584,12 @@ Module CommonModule
                         ' Whole-cell subscript or superscript: alignment is overridden with fixed
                         ' values, and the font height is halved, for example 10 to 5.
                         If S_Cell.font.Subscript Then
-                            S_Cell.lHorizontalAlignment = -4131
+                            S_Cell.lHorizontalAlignment = Excel.XlHAlign.xlHAlignLeft
                             S_Cell.lVerticalAlignment = -4107
                             S_Cell.font.dbHeight = S_Cell.font.dbHeight / 2
                         End If
                         If S_Cell.font.Superscript Then
-                            S_Cell.lHorizontalAlignment = -4131
+                            S_Cell.lHorizontalAlignment = Excel.XlHAlign.xlHAlignLeft
                             S_Cell.lVerticalAlignment = -4160
                             S_Cell.font.dbHeight = S_Cell.font.dbHeight / 2
                         End If

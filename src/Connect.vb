@@ -60,10 +60,10 @@ Partial Public Class Connect
 	Public Sub OnDisconnection(ByVal RemoveMode As Extensibility.ext_DisconnectMode, ByRef custom As System.Array) Implements Extensibility.IDTExtensibility2.OnDisconnection
 		' Delete the command bar entry and the menu entry when the add-in is unloaded
 		On Error Resume Next
-		' If no finish command completed, result 0 is reported under 1226 on unload. A completed
+		' If no finish command completed, result 0 is reported with WM_FINISH on unload. A completed
 		' finish reports 1 itself and sets bFinish, so this call is skipped.
 		If Not bFinish Then
-			Call QueryResult(1226, 0)
+			Call QueryResult(WM_FINISH, 0)
 		End If
 		'Delete the command bar entry
 		With FinishButton
@@ -190,7 +190,7 @@ Partial Public Class Connect
 		ReDim LengthEntsArray(0)
 		LayerArray(1) = "*All*"
 		Filename = GetTempPath()
-		Filename = Filename & "{64A39BD7-3978-4194-AAC8-BFFD6C4FD2B7}.dat"
+		Filename = Filename & INFOFILE
 		FileNum = FreeFile()
 		FileOpen(FileNum, Filename, OpenMode.Input)
 		bFirst = True
@@ -203,19 +203,19 @@ Partial Public Class Connect
 			' Lines are trimmed and compared without regard to case, so these markers match
 			' despite padding. A marker line sets NewLine False, so it switches the section and is
 			' never stored as data.
-			If StrComp(Trim(LineStr), "{1C506BA6-F541-4f55-A3F0-574444869B9D}", CompareMethod.Text) = 0 Then
+			If StrComp(Trim(LineStr), BLOCKFLAG, CompareMethod.Text) = 0 Then
 				LineKind = 0
 				NewLine = False
 			End If
-			If StrComp(Trim(LineStr), "{B74F1CD2-113E-4a64-BE6C-DEE62E7976C7}", CompareMethod.Text) = 0 Then
+			If StrComp(Trim(LineStr), AREAFLAG, CompareMethod.Text) = 0 Then
 				LineKind = 1
 				NewLine = False
 			End If
-			If StrComp(Trim(LineStr), "{C80B803C-72A5-4dde-810E-288A1CF263E5}", CompareMethod.Text) = 0 Then
+			If StrComp(Trim(LineStr), LENGTHFLAG, CompareMethod.Text) = 0 Then
 				LineKind = 2
 				NewLine = False
 			End If
-			If StrComp(Trim(LineStr), "{A80FB26E-49DB-488d-BD93-01B4E8B0656A}", CompareMethod.Text) = 0 Then
+			If StrComp(Trim(LineStr), LAYERFLAG, CompareMethod.Text) = 0 Then
 				LineKind = 3
 				NewLine = False
 			End If
@@ -358,7 +358,7 @@ L0:
 		' True here and False in FinishMenuItem_Click is the only difference between the two
 		' finish commands.
 		Call TransAllDataToAcad(True)
-		Call QueryResult(1226, 1)
+		Call QueryResult(WM_FINISH, 1)
 		bFinish = True
 	End Sub
 	'*****************************************************************************
@@ -457,7 +457,7 @@ L0:
         End If
 		oXL.XlsApp.DisplayAlerts = False
 		Call TransAllDataToAcad(False)
-		Call QueryResult(1226, 1)
+		Call QueryResult(WM_FINISH, 1)
 		bFinish = True
 	End Sub
 	'*****************************************************************************

@@ -38,10 +38,8 @@ Me.Hide()
         End With
 
         Rst = 1
-        ' &H80000001 is HKEY_CURRENT_USER and 2 asks for set-value access; a result of 0 means
-        ' success.
-        Rst = RegCreateKeyEx(&H80000001, InstallRegPathSetupKey, CLng(0), vbNullString, 0, 2, SecAttr, rhk, CLng(0))
-        If Rst = 0 Then
+        Rst = RegCreateKeyEx(HKEY_CURRENT_USER, InstallRegPathSetupKey, CLng(0), vbNullString, 0, KEY_SET_VALUE, SecAttr, rhk, CLng(0))
+        If Rst = ERROR_SUCCESS Then
             Dim Buffer As String
             RegSetValueEx(CLng(rhk), "SizeType", CLng(0), REG_SZ, lpSubKey, LenB(lpSubKey))
             Buffer = Trim(CStr(FontSizeOpt))
@@ -66,22 +64,21 @@ L0:
         Rst = 1
         FontSizeOpt = 0
         FontOpt = 1
-        ' Defaults set above stay in force when the key or a value is missing; 1 asks for query
-        ' access.
-        Rst = RegOpenKeyEx(&H80000001, InstallRegPathSetupKey, CLng(0), 1, rhk)
-		If Rst = 0 Then
+        ' Defaults set above stay in force when the key or a value is missing.
+        Rst = RegOpenKeyEx(HKEY_CURRENT_USER, InstallRegPathSetupKey, CLng(0), KEY_QUERY_VALUE, rhk)
+		If Rst = ERROR_SUCCESS Then
             spnLen = 255
             Dim spn As String = New String(Chr(0), spnLen)
             RegQueryValueEx(rhk, "FontSizeOpt", CLng(0), ValType, spn, spnLen)
-            ' Type 1 is REG_SZ; only numeric strings replace the default.
-            If ValType = 1 And IsNumeric(Trim(spn)) Then
+            ' Only numeric strings replace the default.
+            If ValType = REG_SZ And IsNumeric(Trim(spn)) Then
                 FontSizeOpt = Trim(spn)
             End If
             ' The previous query overwrote the length, so it is reset before reuse.
             spnLen = 255
             spn = New String(Chr(0), spnLen)
             RegQueryValueEx(rhk, "FontOpt", CLng(0), ValType, spn, spnLen)
-            If ValType = 1 And IsNumeric(Trim(spn)) Then
+            If ValType = REG_SZ And IsNumeric(Trim(spn)) Then
                 FontOpt = Trim(spn)
             End If
             RegCloseKey(rhk)

@@ -7,7 +7,7 @@ Partial Friend Class Frm_InsertFunc
     Inherits System.Windows.Forms.Form
 	Private Sub Chk_AttrCal_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Chk_AttrCal.CheckStateChanged
         On Error GoTo ErrorHandle
-		If Chk_AttrCal.CheckState = 1 Then
+		If Chk_AttrCal.CheckState = System.Windows.Forms.CheckState.Checked Then
 			Cmb_Tag.Enabled = True
 			' Enabled boxes use the window background system colour. Disabled ones use the control
 			' face colour.
@@ -76,7 +76,7 @@ DataErrHandler:
 		With m_Frm_Msg
 			' The block and tag are passed to the query as one text, separated by a line feed.
 			.Txt_Function.Text = Cmb_Block.Text & Chr(10) & Cmb_Tag.Text
-			If QueryResult(1224, 0) Then
+			If QueryResult(WM_QUERYLIST, 0) Then
 				For i = 0 To m_Frm_Msg.List_Result.Items.Count - 1
 					Temp_Str = Compatibility.VB6.GetItemString(m_Frm_Msg.List_Result, i)
 					' Empty result entries are skipped.
@@ -144,7 +144,7 @@ DataErrHandler:
 			.Txt_Function.Text = Temp_Str
 			' The cell value is written only when the query reports success. On failure the note
 			' keeps the formula but the old cell value stays.
-			Result_Bln = QueryResult(1225, -1)
+			Result_Bln = QueryResult(WM_QUERYVALUE, -1)
 			If Result_Bln Then
 				Trg_Range.Value = .Txt_Result.Text
 			End If
@@ -161,7 +161,7 @@ DataErrHandler:
 		Dim i As Short
 		
 		' The attribute check starts off, and the tag and value boxes are disabled to match.
-		Chk_AttrCal.CheckState = 0
+		Chk_AttrCal.CheckState = System.Windows.Forms.CheckState.Unchecked
 		Cmb_Tag.Enabled = False
 		Cmb_Tag.BackColor = System.Drawing.SystemColors.Control
 		Cmb_Value.Enabled = False
@@ -237,7 +237,7 @@ ErrorHandle:
 				Cmb_Func.Enabled = True
 				Cmb_Func.BackColor = System.Drawing.SystemColors.Window
 				Chk_AttrCal.Enabled = True
-				If Chk_AttrCal.CheckState = 1 Then
+				If Chk_AttrCal.CheckState = System.Windows.Forms.CheckState.Checked Then
 					Cmb_Tag.Enabled = True
 					Cmb_Tag.BackColor = System.Drawing.SystemColors.Window
 					Cmb_Value.Enabled = True
@@ -313,7 +313,7 @@ ErrorHandle:
 			Exit Function
 		End If
 		
-		If Chk_AttrCal.CheckState = 1 Then
+		If Chk_AttrCal.CheckState = System.Windows.Forms.CheckState.Checked Then
 			If Cmb_Tag.SelectedIndex = -1 Then
 				MsgBox("The tag can't be empty.", MsgBoxStyle.Information, "AutoXlsTable")
 				Exit Function
@@ -335,7 +335,7 @@ ErrorHandle:
 			End If
 		End If
 		
-		If Chk_AttrCal.CheckState = 1 Then
+		If Chk_AttrCal.CheckState = System.Windows.Forms.CheckState.Checked Then
 			' Example: block DOOR, layer A-WALL, tag TYPE, value D1 gives
 			' "AttCount(DOOR,A-WALL,TYPE,D1)". Every part is trimmed.
 			BlockCal = "AttCount(" & Trim(Cmb_Block.SelectedItem.ToString) & "," & Trim(Compatibility.VB6.GetItemString(Cmb_Func, Cmb_Func.SelectedIndex)) & "," & Trim(Compatibility.VB6.GetItemString(Cmb_Tag, Cmb_Tag.SelectedIndex)) & "," & Trim(Cmb_Value.Text) & ")"
@@ -445,7 +445,7 @@ ErrorHandle:
 				Cmb_Value.Text = Value_Str
 				' Setting the check state raises CheckStateChanged, which enables the tag and
 				' value boxes again.
-				Chk_AttrCal.CheckState = 1
+				Chk_AttrCal.CheckState = System.Windows.Forms.CheckState.Checked
 			End If
 		ElseIf (StrComp(VB.Left(Formula_Str, Len("BlockCount(")), "BlockCount(", CompareMethod.Text) = 0) Then 
 			BlockFormulaParse(Formula_Str, Block_Str, Func_Str)

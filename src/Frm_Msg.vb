@@ -10,13 +10,13 @@ Friend Class Frm_Msg
 		On Error GoTo Errors_Occur
 
 		' Matches by title only; zero means the helper window is absent and nothing is sent.
-		P_Handle = FindWindow(vbNullString, "{8f16750d-97df-4e1e-b002-1c4fce0bcebe}")
+		P_Handle = FindWindow(vbNullString, Xls2CADMsgDlg)
 
         If P_Handle <> 0 Then
 
             Txt_Function.Text = "Hello,World!"
             ' Sends the two boxes' window handles as the message parameters, not their text.
-            SendMessage(P_Handle, 1225, Txt_Function.Handle.ToInt64, Txt_Result.Handle.ToInt64)
+            SendMessage(P_Handle, WM_QUERYVALUE, Txt_Function.Handle.ToInt64, Txt_Result.Handle.ToInt64)
 
         End If
 
@@ -32,12 +32,12 @@ Errors_Occur:
 		
 		On Error GoTo Errors_Occur
 
-		P_Handle = FindWindow(vbNullString, "{8f16750d-97df-4e1e-b002-1c4fce0bcebe}")
+		P_Handle = FindWindow(vbNullString, Xls2CADMsgDlg)
 
         If P_Handle <> 0 Then
 
             ' Gives the helper this box's handle; text it writes there raises TextChanged below.
-            SendMessage(P_Handle, 1228, Txt_Msg.Handle.ToInt64, 0)
+            SendMessage(P_Handle, WM_STARTUPFINISH, Txt_Msg.Handle.ToInt64, 0)
 
         End If
 
@@ -64,7 +64,7 @@ Errors_Occur:
 
         ' Exact key transfers without alignment; the key inside other text, in any case, transfers
         ' with alignment.
-        If Trim(Txt_Msg.Text) = "{40818618-BF95-483b-9919-1B2B5467EA4E}" Then
+        If Trim(Txt_Msg.Text) = TRANSMESSAGE Then
 
             SetDateAndNumHAlign(False)
 
@@ -74,7 +74,7 @@ Errors_Occur:
             Txt_Msg.Text = ""
 
 
-        ElseIf InStr(1, Trim(Txt_Msg.Text), "{40818618-BF95-483b-9919-1B2B5467EA4E}", CompareMethod.Text) > 0 Then
+        ElseIf InStr(1, Trim(Txt_Msg.Text), TRANSMESSAGE, CompareMethod.Text) > 0 Then
 
             SetDateAndNumHAlign(True)
 

@@ -148,9 +148,8 @@ Private Sub Cmd_OK_Click(ByVal eventSender As System.Object, ByVal eventArgs As 
     If Trim(Txt_TxtClrIndex.Text) = "" Then Txt_TxtClrIndex.Text = " "
     If Trim(Txt_LineClrIndex.Text) = "" Then Txt_LineClrIndex.Text = " "
 
-    ' &H80000001 is HKEY_CURRENT_USER and access mask 2 is KEY_SET_VALUE. The key is created if it
-    ' is missing. When the call fails, nothing is saved and the dialog still closes.
-    Stupid = RegCreateKeyEx(&H80000001, InstallRegPathSetupKey, 0, vbNullString, REG_OPTION_NON_VOLATILE, 2, SecAttr, hKey, 0)
+    ' The key is created if it is missing. When the call fails, nothing is saved and the dialog still closes.
+    Stupid = RegCreateKeyEx(HKEY_CURRENT_USER, InstallRegPathSetupKey, 0, vbNullString, REG_OPTION_NON_VOLATILE, KEY_SET_VALUE, SecAttr, hKey, 0)
     If Stupid = ERROR_SUCCESS Then
         RegSetValueEx(hKey, "LayerLine", 0, REG_SZ, Txt_LayerLine.Text, LenB(Txt_LayerLine.Text))
         RegSetValueEx(hKey, "LayerText", 0, REG_SZ, Txt_LayerText.Text, LenB(Txt_LayerText.Text))
@@ -222,9 +221,8 @@ Private Sub Frm_Setup_Load(ByVal eventSender As System.Object, ByVal eventArgs A
         MsgBox("Wrong scale.", MsgBoxStyle.Critical, "AutoXlsTable")
         Exit Sub
     End If
-    ' Access mask 1 is KEY_QUERY_VALUE. If the key is missing, the designer defaults stay and both
-    ' colour options stay 0.
-    Stupid = RegOpenKeyEx(&H80000001, InstallRegPathSetupKey, 0, 1, hKey)
+    ' If the key is missing, the designer defaults stay and both colour options stay 0.
+    Stupid = RegOpenKeyEx(HKEY_CURRENT_USER, InstallRegPathSetupKey, 0, KEY_QUERY_VALUE, hKey)
     If Stupid = ERROR_SUCCESS Then
         ' RegQueryValueEx overwrites Lenv with the size it returned, so it must be reset to 255
         ' before every query.
@@ -351,8 +349,8 @@ Private Sub Opt_LineClrByAcad_CheckedChanged(ByVal eventSender As System.Object,
     ' the newly checked button acts.
     If CBool(eventSender.Checked) Then
         Txt_LineClrIndex.Enabled = True
-        ' &H80000005 is the OLE system window colour. The By Excel and By Layer handlers use
-        ' &H8000000F, the button face colour, to make the box look disabled.
+        ' The By Excel and By Layer handlers use the button face colour to make the box look
+        ' disabled.
         Txt_LineClrIndex.BackColor = System.Drawing.SystemColors.Window
         Cmd_LineClr.Enabled = True
         LineColorOpt = 2

@@ -233,9 +233,8 @@ ByException:
         If Opt_TextReverse_Word.Checked Then ReverseText = 1
         If Opt_TextReverse_Char.Checked Then ReverseText = 2
         lpSubKey = InstallRegPathSetupKey
-        ' &H80000001 is HKEY_CURRENT_USER, so settings are kept per user. The key is created when
-        ' missing, and access 2 is KEY_SET_VALUE.
-        lResult = RegCreateKeyEx(&H80000001, lpSubKey, 0, vbNullString, REG_OPTION_NON_VOLATILE, 2, lpSecAttributes, lphKey, 0)
+        ' Settings are kept per user. The key is created when missing.
+        lResult = RegCreateKeyEx(HKEY_CURRENT_USER, lpSubKey, 0, vbNullString, REG_OPTION_NON_VOLATILE, KEY_SET_VALUE, lpSecAttributes, lphKey, 0)
         If lResult = ERROR_SUCCESS Then
             RegSetValueEx(lphKey, "LayerLine", 0, REG_SZ, Txt_LayerLine.Text, LenB(Txt_LayerLine.Text))
 
@@ -319,7 +318,7 @@ ByException:
         Exit Sub
 ' Values written before the failure stay in the registry. The dialog hides in either case.
 ErrHandle:
-        MsgBox("Saving setting fails.", 16, "AutoXlsTable")
+        MsgBox("Saving setting fails.", MsgBoxStyle.Critical, "AutoXlsTable")
         If lResult = ERROR_SUCCESS Then
             RegCloseKey(lphKey)
         End If
@@ -478,9 +477,8 @@ ByException:
         Dim lpData As String
         Dim lpType As Integer
         lpSubKey = InstallRegPathSetupKey
-        ' Access 1 is KEY_QUERY_VALUE. When the key is missing nothing is read, and the designer
-        ' defaults stay.
-        lResult = RegOpenKeyEx(&H80000001, lpSubKey, 0, 1, lphKey)
+        ' When the key is missing nothing is read, and the designer defaults stay.
+        lResult = RegOpenKeyEx(HKEY_CURRENT_USER, lpSubKey, 0, KEY_QUERY_VALUE, lphKey)
         If lResult = ERROR_SUCCESS Then
 
             'Hastext option
@@ -584,7 +582,7 @@ ByException:
 
 
         lpSubKey = InstallRegPathSetupKey
-        lResult = RegOpenKeyEx(&H80000001, lpSubKey, 0, 1, lphKey)
+        lResult = RegOpenKeyEx(HKEY_CURRENT_USER, lpSubKey, 0, KEY_QUERY_VALUE, lphKey)
         If lResult = ERROR_SUCCESS Then
 
             'Tab sel index
@@ -996,7 +994,7 @@ ByException:
 
         Exit Sub
 ErrHandle:
-        MsgBox("Reading setting fails.", 16, "AutoXlsTable")
+        MsgBox("Reading setting fails.", MsgBoxStyle.Critical, "AutoXlsTable")
         If lResult = ERROR_SUCCESS Then
             RegCloseKey(lphKey)
         End If
@@ -1008,8 +1006,8 @@ ErrHandle:
     Private Sub Default_Renamed_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Default_Renamed.Click
         Dim nResponse As Short
 
-        ' Style 3 shows Yes, No and Cancel, and only Yes resets.
-        nResponse = MsgBox("Are you sure? This will clear your setup data!", 03)
+        ' Only Yes resets.
+        nResponse = MsgBox("Are you sure? This will clear your setup data!", MsgBoxStyle.YesNoCancel)
 
 
         If nResponse = MsgBoxResult.Yes Then

@@ -51,7 +51,7 @@ Friend Class Frm_WidthAndHeight
         ' A failure to create or write the key is ignored, and the dialog still closes.
         retval = RegCreateKeyEx(HKEY_CURRENT_USER, key, 0, "", 0, KEY_SET_VALUE, sa, hKey, ItemCount)
 
-        If retval = 0 Then
+        If retval = ERROR_SUCCESS Then
             retval = RegSetValueEx(hKey, "SizeType", 0, REG_SZ, SizeType, LenB(SizeType))
             retval = RegCloseKey(hKey)
         End If
@@ -69,14 +69,14 @@ Friend Class Frm_WidthAndHeight
         retval = 1
         key = InstallRegPathSetupKey
         retval = RegOpenKeyEx(HKEY_CURRENT_USER, key, 0, KEY_QUERY_VALUE, hKey)
-        If retval = 0 Then
+        If retval = ERROR_SUCCESS Then
             lDataBufferSize = 255
             strBuffer = New String(CStr(Chr(0)), lDataBufferSize)
             retval = RegQueryValueEx(hKey, "SizeType", 0, REG_SZ, strBuffer, lDataBufferSize)
 
             ' The query resets the size to the number of bytes read. If the value is missing,
             ' neither option is changed.
-            If retval = 0 And lDataBufferSize > 0 Then
+            If retval = ERROR_SUCCESS And lDataBufferSize > 0 Then
                 SizeType = Strings.Left(strBuffer, lDataBufferSize)
                 If StrComp(SizeType, "0", CompareMethod.Text) = 0 Then
                     Opt_Excel.Checked = True

@@ -977,25 +977,25 @@ Module CommonModule
     ''' For example, "0.000" gives 3 and "0" gives 0. "#,##0.00" gives 6, because every remaining
     ''' character counts.
     ''' </summary>
-    Function GetCellUnit(ByVal szCellFomatUnit As String) As Integer
+    Function GetCellUnit(ByVal szCellFormatUnit As String) As Integer
         On Error GoTo LocalErrHdl
-        If szCellFomatUnit = "" Or Not szCellFomatUnit.Length > 0 Then
+        If szCellFormatUnit = "" Or Not szCellFormatUnit.Length > 0 Then
             GetCellUnit = -1
             Exit Function
         End If
-        If szCellFomatUnit.Contains("0")  Then
+        If szCellFormatUnit.Contains("0")  Then
         Else
             GetCellUnit = -1
             Exit Function
         End If
-        szCellFomatUnit = Microsoft.VisualBasic.Replace(szCellFomatUnit, "_", "")
-        If szCellFomatUnit.Contains("0.") Then
-            szCellFomatUnit = Microsoft.VisualBasic.Replace(szCellFomatUnit, "0.", "")
-            If szCellFomatUnit = "" Or Not szCellFomatUnit.Length > 0 Then
+        szCellFormatUnit = Microsoft.VisualBasic.Replace(szCellFormatUnit, "_", "")
+        If szCellFormatUnit.Contains("0.") Then
+            szCellFormatUnit = Microsoft.VisualBasic.Replace(szCellFormatUnit, "0.", "")
+            If szCellFormatUnit = "" Or Not szCellFormatUnit.Length > 0 Then
                 GetCellUnit = -1
                 Exit Function
             End If
-            GetCellUnit = szCellFomatUnit.Trim.Length
+            GetCellUnit = szCellFormatUnit.Trim.Length
         Else
             GetCellUnit = 0
         End If
@@ -1013,8 +1013,8 @@ Module CommonModule
     Public Sub TransAllDataToAcad(ByVal bselected As Boolean)
         On Error Resume Next
         Dim objRange, cellRange, expandRange, curRange As Excel.Range
-        Dim y, x, k, IndexRow, IndexCol, IndexChars, lIndexChars, CharPos As Integer
-        Dim CorrectRow, CorrectCol, Correctwidth As Boolean
+        Dim y, x, k, LastExpandCol, IndexCol, IndexChars, lIndexChars, CharPos As Integer
+        Dim bBorderless, bBlankCell, bRunHasText As Boolean
         Dim bNeedMerge, bhide, bHideExpand As Boolean
         Dim beginTop, beginLeft As Double
         Dim MapSharedMemFilePos As Long
@@ -1026,7 +1026,7 @@ Module CommonModule
         Dim ExpandBegin As Boolean
         Dim expandAddr As String = ""
         Dim expandWidth As Double
-        Dim s() As Byte
+        Dim textBytes() As Byte
         Dim fontsName As String = ""
         If bselected Then
             curRange = oXL.XlsApp.Selection
@@ -1125,12 +1125,12 @@ Module CommonModule
                     S_Cell.bHide = False
                 End If
                 If Not S_Cell.bHide Then
-                    ' CorrectCol stays True only while nothing drawable has been found: no fill,
-                    ' pattern, border or text. A cell that ends with CorrectCol True is marked
-                    ' bBlank and gets no record. CorrectRow is cleared only by borders and finally
+                    ' bBlankCell stays True only while nothing drawable has been found: no fill,
+                    ' pattern, border or text. A cell that ends with bBlankCell True is marked
+                    ' bBlank and gets no record. bBorderless is cleared only by borders and finally
                     ' becomes bNoBorder.
-                    CorrectCol = True
-                    CorrectRow = True
+                    bBlankCell = True
+                    bBorderless = True
                     cellRange = curRange.Item(y, x)
                     InitCellStruct(S_Cell)
                     objRange = cellRange
@@ -1142,7 +1142,7 @@ Module CommonModule
                         S_Cell.interior.color = &HFFFFFF
                     End If
                     If S_Cell.interior.color <> &HFFFFFF Then
-                        CorrectCol = False 
+                        bBlankCell = False 
                         S_Cell.bHaveBkColor = True
                     Else
                         S_Cell.bHaveBkColor = False
@@ -1169,7 +1169,7 @@ Module CommonModule
                         End If
                     End If
                     If S_Cell.interior.Pattern <> -4142 Then
-                        CorrectCol = False
+                        bBlankCell = False
                     End If
                     ' For an unmerged cell the merge area is the cell itself, so the two addresses
                     ' are equal.
@@ -1189,43 +1189,43 @@ Module CommonModule
                                 If S_Cell.borders.edgeTop.lType <> -4142 Then
                                     S_Cell.borders.edgeTop.lColor = objRange.MergeArea.Borders(Excel.XlBordersIndex.xlEdgeTop).Color()
                                     S_Cell.borders.edgeTop.lWeight = objRange.MergeArea.Borders(Excel.XlBordersIndex.xlEdgeTop).Weight()
-                                    CorrectCol = False
-                                    CorrectRow = False
+                                    bBlankCell = False
+                                    bBorderless = False
                                 End If
                                 S_Cell.borders.edgeLeft.lType = objRange.MergeArea.Borders(Excel.XlBordersIndex.xlEdgeLeft).LineStyle()
                                 If S_Cell.borders.edgeLeft.lType <> -4142 Then
                                     S_Cell.borders.edgeLeft.lColor = objRange.MergeArea.Borders(Excel.XlBordersIndex.xlEdgeLeft).Color()
                                     S_Cell.borders.edgeLeft.lWeight = objRange.MergeArea.Borders(Excel.XlBordersIndex.xlEdgeLeft).Weight()
-                                    CorrectCol = False
-                                    CorrectRow = False
+                                    bBlankCell = False
+                                    bBorderless = False
                                 End If
                                 S_Cell.borders.edgeBottom.lType = objRange.MergeArea.Borders(Excel.XlBordersIndex.xlEdgeBottom).LineStyle
                                 If S_Cell.borders.edgeBottom.lType <> -4142 Then
                                     S_Cell.borders.edgeBottom.lColor = objRange.MergeArea.Borders(Excel.XlBordersIndex.xlEdgeBottom).Color()
                                     S_Cell.borders.edgeBottom.lWeight = objRange.MergeArea.Borders(Excel.XlBordersIndex.xlEdgeBottom).Weight()
-                                    CorrectCol = False
-                                    CorrectRow = False
+                                    bBlankCell = False
+                                    bBorderless = False
                                 End If
                                 S_Cell.borders.edgeRight.lType = objRange.MergeArea.Borders(Excel.XlBordersIndex.xlEdgeRight).LineStyle()
                                 If S_Cell.borders.edgeRight.lType <> -4142 Then
                                     S_Cell.borders.edgeRight.lColor = objRange.MergeArea.Borders(Excel.XlBordersIndex.xlEdgeRight).Color()
                                     S_Cell.borders.edgeRight.lWeight = objRange.MergeArea.Borders(Excel.XlBordersIndex.xlEdgeRight).Weight()
-                                    CorrectCol = False
-                                    CorrectRow = False
+                                    bBlankCell = False
+                                    bBorderless = False
                                 End If
                                 S_Cell.borders.diagonalDown.lType = objRange.MergeArea.Borders(Excel.XlBordersIndex.xlDiagonalDown).LineStyle()
                                 If S_Cell.borders.diagonalDown.lType <> -4142 Then
                                     S_Cell.borders.diagonalDown.lColor = objRange.MergeArea.Borders(Excel.XlBordersIndex.xlDiagonalDown).Color()
                                     S_Cell.borders.diagonalDown.lWeight = objRange.MergeArea.Borders(Excel.XlBordersIndex.xlDiagonalDown).Weight()
-                                    CorrectCol = False
-                                    CorrectRow = False
+                                    bBlankCell = False
+                                    bBorderless = False
                                 End If
                                 S_Cell.borders.diagonalUp.lType = objRange.MergeArea.Borders(Excel.XlBordersIndex.xlDiagonalUp).LineStyle()
                                 If S_Cell.borders.diagonalUp.lType <> -4142 Then
                                     S_Cell.borders.diagonalUp.lColor = objRange.MergeArea.Borders(Excel.XlBordersIndex.xlDiagonalUp).Color()
                                     S_Cell.borders.diagonalUp.lWeight = objRange.MergeArea.Borders(Excel.XlBordersIndex.xlDiagonalUp).Weight()
-                                    CorrectCol = False
-                                    CorrectRow = False
+                                    bBlankCell = False
+                                    bBorderless = False
                                 End If
                                 ' The record covers the whole merged block, not just its first
                                 ' cell.
@@ -1248,43 +1248,43 @@ Module CommonModule
                             If S_Cell.borders.diagonalDown.lType <> -4142 Then
                                 S_Cell.borders.diagonalDown.lColor = objRange.Borders.Item(Excel.XlBordersIndex.xlDiagonalDown).Color()
                                 S_Cell.borders.diagonalDown.lWeight = objRange.Borders.Item(Excel.XlBordersIndex.xlDiagonalDown).Weight()
-                                CorrectCol = False
-                                CorrectRow = False
+                                bBlankCell = False
+                                bBorderless = False
                             End If
                             S_Cell.borders.diagonalUp.lType = objRange.Borders.Item(Excel.XlBordersIndex.xlDiagonalUp).LineStyle()
                             If S_Cell.borders.diagonalUp.lType <> -4142 Then
                                 S_Cell.borders.diagonalUp.lColor = objRange.Borders.Item(Excel.XlBordersIndex.xlDiagonalUp).Color()
                                 S_Cell.borders.diagonalUp.lWeight = objRange.Borders.Item(Excel.XlBordersIndex.xlDiagonalUp).Weight()
-                                CorrectCol = False
-                                CorrectRow = False
+                                bBlankCell = False
+                                bBorderless = False
                             End If
                             S_Cell.borders.edgeTop.lType = objRange.Borders.Item(Excel.XlBordersIndex.xlEdgeTop).LineStyle()
                             If S_Cell.borders.edgeTop.lType <> -4142 Then
                                 S_Cell.borders.edgeTop.lColor = objRange.Borders.Item(Excel.XlBordersIndex.xlEdgeTop).Color()
                                 S_Cell.borders.edgeTop.lWeight = objRange.Borders.Item(Excel.XlBordersIndex.xlEdgeTop).Weight()
-                                CorrectCol = False
-                                CorrectRow = False
+                                bBlankCell = False
+                                bBorderless = False
                             End If
                             S_Cell.borders.edgeLeft.lType = objRange.Borders.Item(Excel.XlBordersIndex.xlEdgeLeft).LineStyle()
                             If S_Cell.borders.edgeLeft.lType <> -4142 Then
                                 S_Cell.borders.edgeLeft.lColor = objRange.Borders.Item(Excel.XlBordersIndex.xlEdgeLeft).Color()
                                 S_Cell.borders.edgeLeft.lWeight = objRange.Borders.Item(Excel.XlBordersIndex.xlEdgeLeft).Weight()
-                                CorrectCol = False
-                                CorrectRow = False
+                                bBlankCell = False
+                                bBorderless = False
                             End If
                             S_Cell.borders.edgeBottom.lType = objRange.Borders.Item(Excel.XlBordersIndex.xlEdgeBottom).LineStyle()
                             If S_Cell.borders.edgeBottom.lType <> -4142 Then
                                 S_Cell.borders.edgeBottom.lColor = objRange.Borders.Item(Excel.XlBordersIndex.xlEdgeBottom).Color()
                                 S_Cell.borders.edgeBottom.lWeight = objRange.Borders.Item(Excel.XlBordersIndex.xlEdgeBottom).Weight()
-                                CorrectCol = False
-                                CorrectRow = False
+                                bBlankCell = False
+                                bBorderless = False
                             End If
                             S_Cell.borders.edgeRight.lType = objRange.Borders.Item(Excel.XlBordersIndex.xlEdgeRight).LineStyle()
                             If S_Cell.borders.edgeRight.lType <> -4142 Then
                                 S_Cell.borders.edgeRight.lColor = objRange.Borders.Item(Excel.XlBordersIndex.xlEdgeRight).Color()
                                 S_Cell.borders.edgeRight.lWeight = objRange.Borders.Item(Excel.XlBordersIndex.xlEdgeRight).Weight()
-                                CorrectCol = False
-                                CorrectRow = False
+                                bBlankCell = False
+                                bBorderless = False
                             End If
                             ' While columns to the right are hidden, edgeRight is taken once from
                             ' this cell's Borders.Item(2). If that gives -4142, the first visible
@@ -1300,8 +1300,8 @@ Module CommonModule
                                             S_Cell.borders.edgeRight.lType = objRange.Borders.Item(2).LineStyle()
                                             S_Cell.borders.edgeRight.lColor = objRange.Borders.Item(2).Color()
                                             S_Cell.borders.edgeRight.lWeight = objRange.Borders.Item(2).Weight()
-                                            CorrectCol = False
-                                            CorrectRow = False
+                                            bBlankCell = False
+                                            bBorderless = False
                                         End If
                                     Else
                                         If bNeedMerge Then
@@ -1309,8 +1309,8 @@ Module CommonModule
                                                 S_Cell.borders.edgeRight.lType = expandRange.Borders.Item(1).LineStyle()
                                                 S_Cell.borders.edgeRight.lColor = expandRange.Borders.Item(1).Color()
                                                 S_Cell.borders.edgeRight.lWeight = expandRange.Borders.Item(1).Weight()
-                                                CorrectCol = False
-                                                CorrectRow = False
+                                                bBlankCell = False
+                                                bBorderless = False
                                             End If
                                             ' Setting the index to the last column ends the For
                                             ' after this pass.
@@ -1331,9 +1331,9 @@ Module CommonModule
                     End If
                     S_Cell.row = y
                     S_Cell.col = x
-                    ' bNoBorder ends up as CorrectRow whatever was assigned above: True exactly
+                    ' bNoBorder ends up as bBorderless whatever was assigned above: True exactly
                     ' when no border other than -4142 was read.
-                    S_Cell.bNoBorder = CorrectRow
+                    S_Cell.bNoBorder = bBorderless
                     ' Text is the displayed, formatted text, so what the cell shows is what gets
                     ' sent.
                     If Microsoft.VisualBasic.Len(objRange.Text) > 0 And bHasText Then
@@ -1361,12 +1361,12 @@ Module CommonModule
                                 fontsName = fontsName & "??" & Trim(objRange.Font.Name)
                             End If
                         End If
-                        ' Bytes in the system default ANSI code page. shape_orig_text has the same
+                        ' Bytes in the system default ANSI code page. cell_orig_text has the same
                         ' length, and writes past its end are skipped as errors.
-                        s = System.Text.Encoding.Default.GetBytes(objRange.Text)
+                        textBytes = System.Text.Encoding.Default.GetBytes(objRange.Text)
                         lIndexChars = 0
-                        Dim shape_orig_text(UBound(s)) As Byte
-                        Dim font As Excel.Characters
+                        Dim cell_orig_text(UBound(textBytes)) As Byte
+                        Dim chars As Excel.Characters
                         Dim fontsub, fontsupe As Boolean
                         Dim nCompare As Integer
                         Dim IndexFonts As Integer = 0
@@ -1375,20 +1375,20 @@ Module CommonModule
                             ' a non-zero StrComp counts as True. If none differs, CharPos ends
                             ' past the last character, and no runs are recorded.
                             For CharPos = 1 To objRange.Characters.Count
-                                font = objRange.Characters(CharPos, 1)
-                                If  StrComp(Microsoft.VisualBasic.Trim(S_Cell.font.szTypeface), Microsoft.VisualBasic.Trim(font.Font.Name)) Then
+                                chars = objRange.Characters(CharPos, 1)
+                                If  StrComp(Microsoft.VisualBasic.Trim(S_Cell.font.szTypeface), Microsoft.VisualBasic.Trim(chars.Font.Name)) Then
                                     Exit For
                                 End If
                             Next
                             For CharPos = CharPos To objRange.Characters.Count
-                                font = objRange.Characters(CharPos, 1)
+                                chars = objRange.Characters(CharPos, 1)
                                 ' The first run is compared against fonts(0), which InitCellStruct
                                 ' set to "Arial". A run in that typeface is not recorded until a
                                 ' different one appears.
                                 If IndexFonts = 0  Then
-                                    nCompare = StrComp(Microsoft.VisualBasic.Trim(S_Cell.fonts(0).szTypeface), Microsoft.VisualBasic.Trim(font.Font.Name))
+                                    nCompare = StrComp(Microsoft.VisualBasic.Trim(S_Cell.fonts(0).szTypeface), Microsoft.VisualBasic.Trim(chars.Font.Name))
                                 Else
-                                    nCompare = StrComp(Microsoft.VisualBasic.Trim(S_Cell.fonts(IndexFonts-1).szTypeface), Microsoft.VisualBasic.Trim(font.Font.Name))
+                                    nCompare = StrComp(Microsoft.VisualBasic.Trim(S_Cell.fonts(IndexFonts-1).szTypeface), Microsoft.VisualBasic.Trim(chars.Font.Name))
                                 End If
                                 If nCompare <> 0 Then
                                     ' At most 32 runs fit in fonts and charsfontpos; later
@@ -1399,7 +1399,7 @@ Module CommonModule
                                     ' A 1-based character position from Excel's Characters, not a
                                     ' byte offset into szText.
                                     S_Cell.charsfontpos(IndexFonts) = CharPos
-                                    With font
+                                    With chars
                                         S_Cell.fonts(IndexFonts).bBold = .Font.Bold
                                         S_Cell.fonts(IndexFonts).bItalic = .Font.Italic
                                         S_Cell.fonts(IndexFonts).lUnderline = .Font.Underline
@@ -1419,89 +1419,89 @@ Module CommonModule
                                 End If
                             Next
                             CharPos = 1                         
-                            ' Each character is taken as two bytes of s: the plain branch copies
+                            ' Each character is taken as two bytes of textBytes: the plain branch copies
                             ' two bytes and the For step moves past them. CharPos and IndexChars
                             ' therefore stay in step only when every character is two bytes in the
                             ' default code page.
-                            For IndexChars = 0 To UBound(s)
-                                font = objRange.Characters(CharPos, 2)
+                            For IndexChars = 0 To UBound(textBytes)
+                                chars = objRange.Characters(CharPos, 2)
                                 ' For "m2" (Latin or Cyrillic m) whose "2" is subscript or
                                 ' superscript while the cell font is not: the first two bytes are
-                                ' kept, a fixed byte pair is written, and four bytes of s are
+                                ' kept, a fixed byte pair is written, and four bytes of textBytes are
                                 ' consumed. Otherwise all four bytes are copied unchanged. Either
                                 ' way, CharPos moves two characters.
-                                If font.Text = "m2" Or font.Text = "м2" Then
+                                If chars.Text = "m2" Or chars.Text = "м2" Then
                                     CharPos = CharPos + 1
-                                    Dim font1 As Excel.Characters
-                                    font1 = objRange.Characters(CharPos, 1)
-                                    fontsub = font1.Font.Subscript
-                                    fontsupe = font1.Font.Superscript
+                                    Dim nextChar As Excel.Characters
+                                    nextChar = objRange.Characters(CharPos, 1)
+                                    fontsub = nextChar.Font.Subscript
+                                    fontsupe = nextChar.Font.Superscript
                                     If fontsub And (fontsub<>S_Cell.font.Subscript) Then
-                                        shape_orig_text(lIndexChars) = s(IndexChars)
+                                        cell_orig_text(lIndexChars) = textBytes(IndexChars)
                                         lIndexChars = lIndexChars + 1
-                                        shape_orig_text(lIndexChars) = s(IndexChars + 1)
+                                        cell_orig_text(lIndexChars) = textBytes(IndexChars + 1)
                                         lIndexChars = lIndexChars + 1
-                                        shape_orig_text(lIndexChars) = &H82
+                                        cell_orig_text(lIndexChars) = &H82
                                         lIndexChars = lIndexChars + 1
-                                        shape_orig_text(lIndexChars) = &H20
+                                        cell_orig_text(lIndexChars) = &H20
                                         lIndexChars = lIndexChars + 1
                                         IndexChars = IndexChars + 3
                                     ElseIf fontsupe And (fontsupe<>S_Cell.font.Superscript) Then
-                                        shape_orig_text(lIndexChars) = s(IndexChars)
+                                        cell_orig_text(lIndexChars) = textBytes(IndexChars)
                                         lIndexChars = lIndexChars + 1
-                                        shape_orig_text(lIndexChars) = s(IndexChars + 1)
+                                        cell_orig_text(lIndexChars) = textBytes(IndexChars + 1)
                                         lIndexChars = lIndexChars + 1
-                                        shape_orig_text(lIndexChars) = &HB2
+                                        cell_orig_text(lIndexChars) = &HB2
                                         lIndexChars = lIndexChars + 1
-                                        shape_orig_text(lIndexChars) = &H0
+                                        cell_orig_text(lIndexChars) = &H0
                                         lIndexChars = lIndexChars + 1
                                         IndexChars = IndexChars + 3
                                     Else
-                                        shape_orig_text(lIndexChars) = s(IndexChars)
+                                        cell_orig_text(lIndexChars) = textBytes(IndexChars)
                                         lIndexChars = lIndexChars + 1
                                         IndexChars = IndexChars + 1
-                                        shape_orig_text(lIndexChars) = s(IndexChars)
+                                        cell_orig_text(lIndexChars) = textBytes(IndexChars)
                                         lIndexChars = lIndexChars + 1
                                         IndexChars = IndexChars + 1
-                                        shape_orig_text(lIndexChars) = s(IndexChars)
+                                        cell_orig_text(lIndexChars) = textBytes(IndexChars)
                                         lIndexChars = lIndexChars + 1
                                         IndexChars = IndexChars + 1
-                                        shape_orig_text(lIndexChars) = s(IndexChars)
+                                        cell_orig_text(lIndexChars) = textBytes(IndexChars)
                                         lIndexChars = lIndexChars + 1
                                     End If
-                                ElseIf font.Text = "m3" Or font.Text = "м3" Then
+                                ElseIf chars.Text = "m3" Or chars.Text = "м3" Then
                                     CharPos = CharPos + 1
-                                    Dim font1 As Excel.Characters
-                                    font1 = objRange.Characters(CharPos, 1)
-                                    fontsupe = font1.Font.Superscript
+                                    Dim nextChar As Excel.Characters
+                                    nextChar = objRange.Characters(CharPos, 1)
+                                    fontsupe = nextChar.Font.Superscript
                                     If fontsupe And (fontsupe<>S_Cell.font.Superscript) Then
-                                        shape_orig_text(lIndexChars) = s(IndexChars)
+                                        cell_orig_text(lIndexChars) = textBytes(IndexChars)
                                         lIndexChars = lIndexChars + 1
-                                        shape_orig_text(lIndexChars) = s(IndexChars + 1)
+                                        cell_orig_text(lIndexChars) = textBytes(IndexChars + 1)
                                         lIndexChars = lIndexChars + 1
-                                        shape_orig_text(lIndexChars) = &HB3
+                                        cell_orig_text(lIndexChars) = &HB3
                                         lIndexChars = lIndexChars + 1
-                                        shape_orig_text(lIndexChars) = &H0
+                                        cell_orig_text(lIndexChars) = &H0
                                         lIndexChars = lIndexChars + 1
                                         IndexChars = IndexChars + 3
                                     Else
-                                        shape_orig_text(lIndexChars) = s(IndexChars)
+                                        cell_orig_text(lIndexChars) = textBytes(IndexChars)
                                         lIndexChars = lIndexChars + 1
                                         IndexChars = IndexChars + 1
-                                        shape_orig_text(lIndexChars) = s(IndexChars)
+                                        cell_orig_text(lIndexChars) = textBytes(IndexChars)
                                         lIndexChars = lIndexChars + 1
                                         IndexChars = IndexChars + 1
-                                        shape_orig_text(lIndexChars) = s(IndexChars)
+                                        cell_orig_text(lIndexChars) = textBytes(IndexChars)
                                         lIndexChars = lIndexChars + 1
                                         IndexChars = IndexChars + 1
-                                        shape_orig_text(lIndexChars) = s(IndexChars)
+                                        cell_orig_text(lIndexChars) = textBytes(IndexChars)
                                         lIndexChars = lIndexChars + 1
                                     End If
                                 Else
-                                    shape_orig_text(lIndexChars) = s(IndexChars)
+                                    cell_orig_text(lIndexChars) = textBytes(IndexChars)
                                     lIndexChars = lIndexChars + 1
                                     IndexChars = IndexChars + 1
-                                    shape_orig_text(lIndexChars) = s(IndexChars)
+                                    cell_orig_text(lIndexChars) = textBytes(IndexChars)
                                     lIndexChars = lIndexChars + 1
                                 End If
                                 CharPos = CharPos + 1
@@ -1509,15 +1509,15 @@ Module CommonModule
                         ' Copies into the fixed szText buffer; bytes past its end are skipped as
                         ' errors.
                         lIndexChars = 0
-                        For IndexChars = 0 To UBound(shape_orig_text)
-                            S_Cell.szText(lIndexChars) = shape_orig_text(IndexChars)
+                        For IndexChars = 0 To UBound(cell_orig_text)
+                            S_Cell.szText(lIndexChars) = cell_orig_text(IndexChars)
                             lIndexChars = lIndexChars + 1
                         Next
                         ' A cell that shows text always gets a record.
-                        CorrectCol = False
+                        bBlankCell = False
                     End If
                     ' Position, size and alignment are read only for cells that will be written.
-                    If Not CorrectCol Then
+                    If Not bBlankCell Then
                         S_Cell.lHorizontalAlignment = objRange.HorizontalAlignment()
                         ' Center Across Selection: when this cell uses it and the next cell is
                         ' empty, the following empty Center Across cells are folded into this one.
@@ -1531,15 +1531,15 @@ Module CommonModule
                             If Not ExpandBegin Then
                                 ExpandBegin = True
                                 If Microsoft.VisualBasic.Len(objRange.Text) <> 0 And Not bhide Then
-                                    Correctwidth = True
+                                    bRunHasText = True
                                 Else
-                                    Correctwidth = False
+                                    bRunHasText = False
                                 End If
                                 For IndexCol = x + 1 To S_Header.lcols
                                     expandRange = curRange.Item(y, IndexCol)
-                                    ' Holds the last column examined; x + 1 < IndexRow means the
+                                    ' Holds the last column examined; x + 1 < LastExpandCol means the
                                     ' run covered more than one following column.
-                                    IndexRow = IndexCol
+                                    LastExpandCol = IndexCol
                                     If expandRange.HorizontalAlignment = Excel.XlHAlign.xlHAlignCenterAcrossSelection And Microsoft.VisualBasic.Len(expandRange.Text) = 0 Then
                                        S_Cell.dbMergeWidth = S_Cell.dbMergeWidth + expandRange.Width()
                                        expandAddr = objRange.Address() & ":" & expandRange.Address()
@@ -1550,8 +1550,8 @@ Module CommonModule
                                         IndexCol = S_Header.lcols + 1
                                     End If
                                 Next IndexCol
-                                If x + 1 < IndexRow Then
-                                    If Correctwidth Then
+                                If x + 1 < LastExpandCol Then
+                                    If bRunHasText Then
                                         S_Cell.borders.edgeRight.lType = -4142
                                     End If
                                 End If
@@ -1564,7 +1564,7 @@ Module CommonModule
                                     S_Cell.dbMergeWidth = expandWidth
                                     expandRange = curRange.Cells(y, x + 1)
                                     If expandRange.HorizontalAlignment = Excel.XlHAlign.xlHAlignCenterAcrossSelection Then
-                                        If Correctwidth Then
+                                        If bRunHasText Then
                                             S_Cell.borders.edgeRight.lType = -4142
                                         End If
                                     End If

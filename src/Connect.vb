@@ -376,20 +376,19 @@ L0:
             ' the conversion below.
             m_Frm_WidthAndHeight.Txt_CADHeight.Text = .RowHeight.ToString
 
-            Dim s2 As Integer
-            Dim temp1 As Double
-            temp1 = .ColumnWidth * 100
-            ' Worked example: ColumnWidth 8.43 gives temp1 843 and Int(843 / 25) * 2 = 66. The
+            Dim acolwidth As Integer
+            Dim Excelwidth As Double
+            Excelwidth = .ColumnWidth * 100
+            ' Worked example: ColumnWidth 8.43 gives Excelwidth 843 and Int(843 / 25) * 2 = 66. The
             ' remainder 18 is not zero, so 6 is added for 72, and 72 * 0.75 = 54. A width of 10
             ' gives 1000, then 80 + 5 = 85, then 63.75.
-            s2 = Int(temp1 / 25.0) * 2
-            If temp1 Mod 25 <> 0 Then
-                s2 = s2 + 6
+            acolwidth = Int(Excelwidth / 25.0) * 2
+            If Excelwidth Mod 25 <> 0 Then
+                acolwidth = acolwidth + 6
             Else
-                s2 = s2 + 5
+                acolwidth = acolwidth + 5
             End If
-            temp1 = (s2 * 0.75)
-            m_Frm_WidthAndHeight.Txt_CADWidth.Text = temp1
+            m_Frm_WidthAndHeight.Txt_CADWidth.Text = acolwidth * 0.75
             Call m_Frm_WidthAndHeight.Show()
         End With
 	End Sub

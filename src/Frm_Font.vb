@@ -25,7 +25,7 @@ Me.Hide()
         Dim Rst As Integer
         Dim rhk As Integer
         Dim SecAttr As SECURITY_ATTRIBUTES
-        Dim lpSubKey As String = ""
+        Dim lpData As String = ""
 
         ' Only sizes from 1 to 409 are applied; anything else leaves the selection and the
         ' registry untouched.
@@ -41,7 +41,7 @@ Me.Hide()
         Rst = RegCreateKeyEx(HKEY_CURRENT_USER, InstallRegPathSetupKey, CLng(0), vbNullString, 0, KEY_SET_VALUE, SecAttr, rhk, CLng(0))
         If Rst = ERROR_SUCCESS Then
             Dim Buffer As String
-            RegSetValueEx(CLng(rhk), "SizeType", CLng(0), REG_SZ, lpSubKey, LenB(lpSubKey))
+            RegSetValueEx(CLng(rhk), "SizeType", CLng(0), REG_SZ, lpData, LenB(lpData))
             Buffer = Trim(CStr(FontSizeOpt))
             RegSetValueEx(CLng(rhk), "FontSizeOpt", CLng(0), REG_SZ, Buffer, LenB(Buffer))
 
@@ -60,26 +60,26 @@ L0:
         Dim Rst As Integer
         Dim rhk As Integer
         Dim ValType As Integer
-        Dim spnLen As Integer
+        Dim dwDataLen As Integer
         Rst = 1
         FontSizeOpt = 0
         FontOpt = 1
         ' Defaults set above stay in force when the key or a value is missing.
         Rst = RegOpenKeyEx(HKEY_CURRENT_USER, InstallRegPathSetupKey, CLng(0), KEY_QUERY_VALUE, rhk)
 		If Rst = ERROR_SUCCESS Then
-            spnLen = 255
-            Dim spn As String = New String(Chr(0), spnLen)
-            RegQueryValueEx(rhk, "FontSizeOpt", CLng(0), ValType, spn, spnLen)
+            dwDataLen = 255
+            Dim lpData As String = New String(Chr(0), dwDataLen)
+            RegQueryValueEx(rhk, "FontSizeOpt", CLng(0), ValType, lpData, dwDataLen)
             ' Only numeric strings replace the default.
-            If ValType = REG_SZ And IsNumeric(Trim(spn)) Then
-                FontSizeOpt = Trim(spn)
+            If ValType = REG_SZ And IsNumeric(Trim(lpData)) Then
+                FontSizeOpt = Trim(lpData)
             End If
             ' The previous query overwrote the length, so it is reset before reuse.
-            spnLen = 255
-            spn = New String(Chr(0), spnLen)
-            RegQueryValueEx(rhk, "FontOpt", CLng(0), ValType, spn, spnLen)
-            If ValType = REG_SZ And IsNumeric(Trim(spn)) Then
-                FontOpt = Trim(spn)
+            dwDataLen = 255
+            lpData = New String(Chr(0), dwDataLen)
+            RegQueryValueEx(rhk, "FontOpt", CLng(0), ValType, lpData, dwDataLen)
+            If ValType = REG_SZ And IsNumeric(Trim(lpData)) Then
+                FontOpt = Trim(lpData)
             End If
             RegCloseKey(rhk)
 		End If

@@ -20,7 +20,7 @@
 	Public WithEvents Cmb_Value As System.Windows.Forms.ComboBox
 	Public WithEvents Cmb_Tag As System.Windows.Forms.ComboBox
 	Public WithEvents Chk_AttrCal As System.Windows.Forms.CheckBox
-	Public WithEvents Cmb_Func As System.Windows.Forms.ComboBox
+	Public WithEvents Cmb_BLayer As System.Windows.Forms.ComboBox
 	Public WithEvents Cmb_Block As System.Windows.Forms.ComboBox
 	Public WithEvents Label_Value As System.Windows.Forms.Label
 	Public WithEvents Label_Tag As System.Windows.Forms.Label
@@ -57,7 +57,7 @@
         Me.Cmb_Value = New System.Windows.Forms.ComboBox
         Me.Cmb_Tag = New System.Windows.Forms.ComboBox
         Me.Chk_AttrCal = New System.Windows.Forms.CheckBox
-        Me.Cmb_Func = New System.Windows.Forms.ComboBox
+        Me.Cmb_BLayer = New System.Windows.Forms.ComboBox
         Me.Cmb_Block = New System.Windows.Forms.ComboBox
         Me.Label_Value = New System.Windows.Forms.Label
         Me.Label_Tag = New System.Windows.Forms.Label
@@ -93,7 +93,7 @@
         Me.Frame1.Controls.Add(Me.Cmb_Value)
         Me.Frame1.Controls.Add(Me.Cmb_Tag)
         Me.Frame1.Controls.Add(Me.Chk_AttrCal)
-        Me.Frame1.Controls.Add(Me.Cmb_Func)
+        Me.Frame1.Controls.Add(Me.Cmb_BLayer)
         Me.Frame1.Controls.Add(Me.Cmb_Block)
         Me.Frame1.Controls.Add(Me.Label_Value)
         Me.Frame1.Controls.Add(Me.Label_Tag)
@@ -145,17 +145,17 @@
         Me.Chk_AttrCal.Text = "Attribute"
         Me.Chk_AttrCal.UseVisualStyleBackColor = False
         '
-        'Cmb_Func
+        'Cmb_BLayer
         '
-        Me.Cmb_Func.BackColor = System.Drawing.SystemColors.Window
-        Me.Cmb_Func.Cursor = System.Windows.Forms.Cursors.Default
-        Me.Cmb_Func.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.Cmb_Func.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.Cmb_Func.Location = New System.Drawing.Point(263, 19)
-        Me.Cmb_Func.Name = "Cmb_Func"
-        Me.Cmb_Func.RightToLeft = System.Windows.Forms.RightToLeft.No
-        Me.Cmb_Func.Size = New System.Drawing.Size(143, 20)
-        Me.Cmb_Func.TabIndex = 8
+        Me.Cmb_BLayer.BackColor = System.Drawing.SystemColors.Window
+        Me.Cmb_BLayer.Cursor = System.Windows.Forms.Cursors.Default
+        Me.Cmb_BLayer.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.Cmb_BLayer.ForeColor = System.Drawing.SystemColors.WindowText
+        Me.Cmb_BLayer.Location = New System.Drawing.Point(263, 19)
+        Me.Cmb_BLayer.Name = "Cmb_BLayer"
+        Me.Cmb_BLayer.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.Cmb_BLayer.Size = New System.Drawing.Size(143, 20)
+        Me.Cmb_BLayer.TabIndex = 8
         '
         'Cmb_Block
         '

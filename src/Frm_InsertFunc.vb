@@ -1,7 +1,6 @@
 Option Strict Off
 Option Explicit On
 Imports VB = Microsoft.VisualBasic
-Imports VBA = Microsoft.Office.Interop
 Imports Microsoft.Office.Interop
 Partial Friend Class Frm_InsertFunc
     Inherits System.Windows.Forms.Form
@@ -104,7 +103,7 @@ DataErrHandler:
 	Private Sub Cmd_OK_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Cmd_Ok.Click
         '------------------------------------------------------------------
 		On Error Resume Next
-		Dim Trg_Range As VBA.Excel.Range
+		Dim Trg_Range As Excel.Range
         Dim Temp_Str As String
         Dim Result_Bln As Boolean
 
@@ -171,10 +170,10 @@ DataErrHandler:
 		' default enable state, which a parsed Area or Length note may then override.
 		Opt_Block.Checked = True
 		
-		' These arrays are 1-based, and index 0 is never read. Cmb_Func is filled with layer
-		' names, so the second formula argument is a layer.
+		' These arrays are 1-based, and index 0 is never read. Cmb_BLayer holds the block's layer,
+		' the second formula argument.
 		For i = 1 To UBound(LayerArray)
-			Cmb_Func.Items.Add((LayerArray(i)))
+			Cmb_BLayer.Items.Add((LayerArray(i)))
 			Cmb_ALayer.Items.Add((LayerArray(i)))
 			Cmb_LLayer.Items.Add((LayerArray(i)))
 			'-------------------------------------------------
@@ -204,8 +203,8 @@ ErrorHandle:
 			If Opt_Area.Checked Then
 				Cmb_Block.Enabled = False
 				Cmb_Block.BackColor = System.Drawing.SystemColors.Control
-				Cmb_Func.Enabled = False
-				Cmb_Func.BackColor = System.Drawing.SystemColors.Control
+				Cmb_BLayer.Enabled = False
+				Cmb_BLayer.BackColor = System.Drawing.SystemColors.Control
 				Chk_AttrCal.Enabled = False
 				Cmb_Tag.Enabled = False
 				Cmb_Tag.BackColor = System.Drawing.SystemColors.Control
@@ -234,8 +233,8 @@ ErrorHandle:
 			If Opt_Block.Checked Then
 				Cmb_Block.Enabled = True
 				Cmb_Block.BackColor = System.Drawing.SystemColors.Window
-				Cmb_Func.Enabled = True
-				Cmb_Func.BackColor = System.Drawing.SystemColors.Window
+				Cmb_BLayer.Enabled = True
+				Cmb_BLayer.BackColor = System.Drawing.SystemColors.Window
 				Chk_AttrCal.Enabled = True
 				If Chk_AttrCal.CheckState = System.Windows.Forms.CheckState.Checked Then
 					Cmb_Tag.Enabled = True
@@ -271,8 +270,8 @@ ErrorHandle:
 			If Opt_Length.Checked Then
 				Cmb_Block.Enabled = False
 				Cmb_Block.BackColor = System.Drawing.SystemColors.Control
-				Cmb_Func.Enabled = False
-				Cmb_Func.BackColor = System.Drawing.SystemColors.Control
+				Cmb_BLayer.Enabled = False
+				Cmb_BLayer.BackColor = System.Drawing.SystemColors.Control
 				Chk_AttrCal.Enabled = False
 				Cmb_Tag.Enabled = False
 				Cmb_Tag.BackColor = System.Drawing.SystemColors.Control
@@ -303,7 +302,7 @@ ErrorHandle:
 			Exit Function
 		End If
 		
-		If Cmb_Block.SelectedIndex = -1 Or Cmb_Func.SelectedIndex = -1 Then
+		If Cmb_Block.SelectedIndex = -1 Or Cmb_BLayer.SelectedIndex = -1 Then
 			MsgBox("Please select function.", MsgBoxStyle.Information, "AutoXlsTable")
 			Exit Function
 		End If
@@ -338,10 +337,10 @@ ErrorHandle:
 		If Chk_AttrCal.CheckState = System.Windows.Forms.CheckState.Checked Then
 			' Example: block DOOR, layer A-WALL, tag TYPE, value D1 gives
 			' "AttCount(DOOR,A-WALL,TYPE,D1)". Every part is trimmed.
-			BlockCal = "AttCount(" & Trim(Cmb_Block.SelectedItem.ToString) & "," & Trim(Compatibility.VB6.GetItemString(Cmb_Func, Cmb_Func.SelectedIndex)) & "," & Trim(Compatibility.VB6.GetItemString(Cmb_Tag, Cmb_Tag.SelectedIndex)) & "," & Trim(Cmb_Value.Text) & ")"
+			BlockCal = "AttCount(" & Trim(Cmb_Block.SelectedItem.ToString) & "," & Trim(Compatibility.VB6.GetItemString(Cmb_BLayer, Cmb_BLayer.SelectedIndex)) & "," & Trim(Compatibility.VB6.GetItemString(Cmb_Tag, Cmb_Tag.SelectedIndex)) & "," & Trim(Cmb_Value.Text) & ")"
 		Else
 			' Example: "BlockCount(DOOR,A-WALL)".
-			BlockCal = "BlockCount(" & Trim(Cmb_Block.SelectedItem.ToString) & "," & Trim(Compatibility.VB6.GetItemString(Cmb_Func, Cmb_Func.SelectedIndex)) & ")"
+			BlockCal = "BlockCount(" & Trim(Cmb_Block.SelectedItem.ToString) & "," & Trim(Compatibility.VB6.GetItemString(Cmb_BLayer, Cmb_BLayer.SelectedIndex)) & ")"
 		End If
 		Exit Function
 ErrorHandle: 
@@ -412,10 +411,10 @@ ErrorHandle:
 		'----------------------------------------------------------
 		On Error GoTo ErrorHandle
 
-		Dim Range_Cell As VBA.Excel.Range
+		Dim Range_Cell As Excel.Range
 		Dim Formula_Str As String
 		Dim Block_Str As String
-		Dim Func_Str As String
+		Dim BlockLayer_Str As String
 		Dim Tag_Str As String
 		Dim Value_Str As String
 		Dim Entity_Str As String
@@ -430,13 +429,13 @@ ErrorHandle:
 		'----------------------------------------------------------
 		'---------Block----------------------------------
 		If (StrComp(VB.Left(Formula_Str, Len("AttCount(")), "AttCount(", CompareMethod.Text) = 0) Then
-			If AttFormulaParse(Formula_Str, Block_Str, Func_Str, Tag_Str, Value_Str) Then
+			If AttFormulaParse(Formula_Str, Block_Str, BlockLayer_Str, Tag_Str, Value_Str) Then
 				Cmb_Tag.Enabled = True
 				Cmb_Tag.BackColor = System.Drawing.SystemColors.Window
 				Cmb_Value.Enabled = True
 				Cmb_Value.BackColor = System.Drawing.SystemColors.Window
 				Cmb_Block.Text = Block_Str
-				Cmb_Func.Text = Func_Str
+				Cmb_BLayer.Text = BlockLayer_Str
 				Cmb_Tag.Items.Clear()
                 ' Cmb_Tag is a DropDownList, which can only show text matching an item. The parsed
                 ' tag is added first so setting Text can select it.
@@ -448,9 +447,9 @@ ErrorHandle:
 				Chk_AttrCal.CheckState = System.Windows.Forms.CheckState.Checked
 			End If
 		ElseIf (StrComp(VB.Left(Formula_Str, Len("BlockCount(")), "BlockCount(", CompareMethod.Text) = 0) Then 
-			BlockFormulaParse(Formula_Str, Block_Str, Func_Str)
+			BlockFormulaParse(Formula_Str, Block_Str, BlockLayer_Str)
 			Cmb_Block.Text = Block_Str
-			Cmb_Func.Text = Func_Str
+			Cmb_BLayer.Text = BlockLayer_Str
 			'---------Area----------------------------------------
 		ElseIf (StrComp(VB.Left(Formula_Str, Len("Area(")), "Area(", CompareMethod.Text) = 0) Then 
 			If AreaFormulaParse(Formula_Str, Entity_Str, Layer_Str, Factor_Str) Then

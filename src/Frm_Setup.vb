@@ -36,8 +36,8 @@ Private Sub Cmd_OK_Click(ByVal eventSender As System.Object, ByVal eventArgs As 
     On Error GoTo MError
     ' Starts at 1 so the error handler calls RegCloseKey only after RegCreateKeyEx has returned
     ' ERROR_SUCCESS and hKey is a real handle.
-    Dim Stupid As Integer
-    Stupid = 1
+    Dim lResult As Integer
+    lResult = 1
     Dim RegValue As String
     Dim Str_Index As String
     Dim hKey As Integer
@@ -149,8 +149,8 @@ Private Sub Cmd_OK_Click(ByVal eventSender As System.Object, ByVal eventArgs As 
     If Trim(Txt_LineClrIndex.Text) = "" Then Txt_LineClrIndex.Text = " "
 
     ' The key is created if it is missing. When the call fails, nothing is saved and the dialog still closes.
-    Stupid = RegCreateKeyEx(HKEY_CURRENT_USER, InstallRegPathSetupKey, 0, vbNullString, REG_OPTION_NON_VOLATILE, KEY_SET_VALUE, SecAttr, hKey, 0)
-    If Stupid = ERROR_SUCCESS Then
+    lResult = RegCreateKeyEx(HKEY_CURRENT_USER, InstallRegPathSetupKey, 0, vbNullString, REG_OPTION_NON_VOLATILE, KEY_SET_VALUE, SecAttr, hKey, 0)
+    If lResult = ERROR_SUCCESS Then
         RegSetValueEx(hKey, "LayerLine", 0, REG_SZ, Txt_LayerLine.Text, LenB(Txt_LayerLine.Text))
         RegSetValueEx(hKey, "LayerText", 0, REG_SZ, Txt_LayerText.Text, LenB(Txt_LayerText.Text))
 
@@ -187,7 +187,7 @@ Private Sub Cmd_OK_Click(ByVal eventSender As System.Object, ByVal eventArgs As 
     Exit Sub
 MError:
     MsgBox("Saving setting fails.", MsgBoxStyle.Critical, "AutoXlsTable")
-    If Stupid = ERROR_SUCCESS Then RegCloseKey(hKey)
+    If lResult = ERROR_SUCCESS Then RegCloseKey(hKey)
     Me.Hide()
 End Sub
 
@@ -207,8 +207,8 @@ Private Sub Frm_Setup_Load(ByVal eventSender As System.Object, ByVal eventArgs A
     On Error GoTo MError
     ' Starts at 1 so the error handler calls RegCloseKey only after RegOpenKeyEx has returned
     ' ERROR_SUCCESS.
-    Dim Stupid As Integer
-    Stupid = 1
+    Dim lResult As Integer
+    lResult = 1
     Dim RegValue As String
     Dim lpct As Integer
     Dim Lenv As Integer
@@ -222,8 +222,8 @@ Private Sub Frm_Setup_Load(ByVal eventSender As System.Object, ByVal eventArgs A
         Exit Sub
     End If
     ' If the key is missing, the designer defaults stay and both colour options stay 0.
-    Stupid = RegOpenKeyEx(HKEY_CURRENT_USER, InstallRegPathSetupKey, 0, KEY_QUERY_VALUE, hKey)
-    If Stupid = ERROR_SUCCESS Then
+    lResult = RegOpenKeyEx(HKEY_CURRENT_USER, InstallRegPathSetupKey, 0, KEY_QUERY_VALUE, hKey)
+    If lResult = ERROR_SUCCESS Then
         ' RegQueryValueEx overwrites Lenv with the size it returned, so it must be reset to 255
         ' before every query.
         Lenv = 255
@@ -340,7 +340,7 @@ Private Sub Frm_Setup_Load(ByVal eventSender As System.Object, ByVal eventArgs A
     Exit Sub
 MError:
     MsgBox("Reading setting fails.", MsgBoxStyle.Critical, "AutoXlsTable")
-    If Stupid = ERROR_SUCCESS Then RegCloseKey(hKey)
+    If lResult = ERROR_SUCCESS Then RegCloseKey(hKey)
     Me.Hide()
 End Sub
 

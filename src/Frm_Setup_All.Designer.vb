@@ -18,7 +18,7 @@
 	Private components As System.ComponentModel.IContainer
 	Public ToolTip1 As System.Windows.Forms.ToolTip
 	Public WithEvents Cmd_Cancel As System.Windows.Forms.Button
-	Public WithEvents Default_Renamed As System.Windows.Forms.Button
+	Public WithEvents Cmd_Default As System.Windows.Forms.Button
 	Public WithEvents Cmd_Ok As System.Windows.Forms.Button
 	Public WithEvents Option_Text_Text As System.Windows.Forms.RadioButton
 	Public WithEvents Option_Text_MText As System.Windows.Forms.RadioButton
@@ -97,7 +97,7 @@
         Me.components = New System.ComponentModel.Container
         Me.ToolTip1 = New System.Windows.Forms.ToolTip(Me.components)
         Me.Cmd_Cancel = New System.Windows.Forms.Button
-        Me.Default_Renamed = New System.Windows.Forms.Button
+        Me.Cmd_Default = New System.Windows.Forms.Button
         Me.Cmd_Ok = New System.Windows.Forms.Button
         Me.Tab_Func_Sel = New System.Windows.Forms.TabControl
         Me._Tab_Func_Sel_TabPage0 = New System.Windows.Forms.TabPage
@@ -207,18 +207,18 @@
         Me.Cmd_Cancel.Text = "&Cancel"
         Me.Cmd_Cancel.UseVisualStyleBackColor = False
         '
-        'Default_Renamed
+        'Cmd_Default
         '
-        Me.Default_Renamed.BackColor = System.Drawing.SystemColors.Control
-        Me.Default_Renamed.Cursor = System.Windows.Forms.Cursors.Default
-        Me.Default_Renamed.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.Default_Renamed.Location = New System.Drawing.Point(244, 328)
-        Me.Default_Renamed.Name = "Default_Renamed"
-        Me.Default_Renamed.RightToLeft = System.Windows.Forms.RightToLeft.No
-        Me.Default_Renamed.Size = New System.Drawing.Size(68, 25)
-        Me.Default_Renamed.TabIndex = 1
-        Me.Default_Renamed.Text = "&Default "
-        Me.Default_Renamed.UseVisualStyleBackColor = False
+        Me.Cmd_Default.BackColor = System.Drawing.SystemColors.Control
+        Me.Cmd_Default.Cursor = System.Windows.Forms.Cursors.Default
+        Me.Cmd_Default.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.Cmd_Default.Location = New System.Drawing.Point(244, 328)
+        Me.Cmd_Default.Name = "Cmd_Default"
+        Me.Cmd_Default.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.Cmd_Default.Size = New System.Drawing.Size(68, 25)
+        Me.Cmd_Default.TabIndex = 1
+        Me.Cmd_Default.Text = "&Default "
+        Me.Cmd_Default.UseVisualStyleBackColor = False
         '
         'Cmd_Ok
         '
@@ -1193,7 +1193,7 @@
         Me.CancelButton = Me.Cmd_Cancel
         Me.ClientSize = New System.Drawing.Size(363, 366)
         Me.Controls.Add(Me.Cmd_Cancel)
-        Me.Controls.Add(Me.Default_Renamed)
+        Me.Controls.Add(Me.Cmd_Default)
         Me.Controls.Add(Me.Cmd_Ok)
         Me.Controls.Add(Me.Tab_Func_Sel)
         Me.Cursor = System.Windows.Forms.Cursors.Default

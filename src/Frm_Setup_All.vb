@@ -11,11 +11,11 @@ Friend Class Frm_Setup_All
 
     ''' <summary>
     ''' Turns a saved index into the text shown in a colour box. Only 1 to 7 become names; any other
-    ''' number is returned as saved. Text that CShort rejects lands in ByInteger1 and returns "".
+    ''' number is returned as saved. Text that CShort rejects lands in NotANumber and returns "".
     ''' That includes the single space written for a blank entry.
     ''' </summary>
     Function SetColor(ByRef ColorTxt As String, ByRef lpData As String)
-        On Error GoTo ByInteger1
+        On Error GoTo NotANumber
 
         Select Case CShort(Trim$(lpData))
             Case 1
@@ -39,7 +39,7 @@ Friend Class Frm_Setup_All
         SetColor = ColorTxt
         Exit Function
 
-ByInteger1:
+NotANumber:
         SetColor = ""
         Exit Function
 
@@ -1003,7 +1003,7 @@ ErrHandle:
     End Sub
 
     'Form invokes this routine to set the default option data
-    Private Sub Default_Renamed_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Default_Renamed.Click
+    Private Sub Cmd_Default_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Cmd_Default.Click
         Dim nResponse As Short
 
         ' Only Yes resets.

@@ -14,7 +14,7 @@ Friend Class Frm_WidthAndHeight
         On Error Resume Next
         Dim key, SizeType As String
         Dim retval, hKey As Integer
-        Dim ItemCount As Integer
+        Dim lpdwDisposition As Integer
         Dim sa As SECURITY_ATTRIBUTES
 
         ' Only the spreadsheet boxes are checked and applied, because drawing values are copied
@@ -49,7 +49,7 @@ Friend Class Frm_WidthAndHeight
 
 
         ' A failure to create or write the key is ignored, and the dialog still closes.
-        retval = RegCreateKeyEx(HKEY_CURRENT_USER, key, 0, "", 0, KEY_SET_VALUE, sa, hKey, ItemCount)
+        retval = RegCreateKeyEx(HKEY_CURRENT_USER, key, 0, "", 0, KEY_SET_VALUE, sa, hKey, lpdwDisposition)
 
         If retval = ERROR_SUCCESS Then
             retval = RegSetValueEx(hKey, "SizeType", 0, REG_SZ, SizeType, LenB(SizeType))
@@ -150,25 +150,23 @@ ErrHand:
 
     Private Sub Txt_CADWidth_Leave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Txt_CADWidth.Leave
         On Error GoTo ErrHand
-        Dim temp As Double
-        Dim acolwidth As Integer, wholenumber As Integer, dropDown As Double
+        Dim acolwidth As Integer, wholenumber As Integer, excelWidth As Double
         Dim cadWidth As Double
         cadWidth = Val(Txt_CADWidth.Text)
 
         ' Converts drawing width to a spreadsheet column width. Example: 30 gives Int(30 / 0.75) =
         ' 40, minus 5 is 35, Int(35 / 2) = 17, so 17 * 0.25 = 4.25, plus 0.12 because 35 is odd,
         ' giving 4.37.
-        temp = Int(cadWidth / 0.75)
-        acolwidth = CInt(temp)
+        acolwidth = Int(cadWidth / 0.75)
         acolwidth = acolwidth - 5
 
         wholenumber = Int(acolwidth / 2)
-        dropDown = wholenumber * 0.25
+        excelWidth = wholenumber * 0.25
         If (acolwidth Mod 2) <> 0 Then
-            dropDown = dropDown + 0.12
+            excelWidth = excelWidth + 0.12
         End If
 
-        Txt_ExcelWidth.Text = CStr(dropDown)
+        Txt_ExcelWidth.Text = CStr(excelWidth)
 ErrHand:
     End Sub
 
@@ -191,7 +189,6 @@ ErrHand:
 
     Private Sub Txt_ExcelWidth_Leave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Txt_ExcelWidth.Leave
         On Error GoTo ErrHand
-        Dim temp As Double
         Dim acolwidth As Integer
         Dim Excelwidth As Double
         Excelwidth = Val(Txt_ExcelWidth.Text)
@@ -201,8 +198,7 @@ ErrHand:
         ' make 40, and 40 * 0.75 = 30. A width of 4.25 gives 34 + 5 = 39, which is 29.25.
         Excelwidth = Excelwidth * 100
 
-        temp = Int(Excelwidth / 25)
-        acolwidth = temp * 2
+        acolwidth = Int(Excelwidth / 25) * 2
 
         If (Excelwidth Mod 25) <> 0 Then
             acolwidth = acolwidth + 6
@@ -210,9 +206,7 @@ ErrHand:
             acolwidth = acolwidth + 5
         End If
 
-        Dim dropDown As Double
-        dropDown = acolwidth * 0.75
-        Txt_CADWidth.Text = CStr(dropDown)
+        Txt_CADWidth.Text = CStr(acolwidth * 0.75)
 ErrHand:
     End Sub
     

@@ -28,7 +28,7 @@ Public Class FunctionTests
         Connect()
         InsertOn("B2", Sub(f)
                            Pick(f.Cmb_Block, "DOOR")
-                           Pick(f.Cmb_Func, "*All*")
+                           Pick(f.Cmb_BLayer, "*All*")
                        End Sub)
         AssertFunction("B2", "BlockCount(DOOR,*All*)", 3)
     End Sub
@@ -40,7 +40,7 @@ Public Class FunctionTests
         Dim results As String() = Nothing
         InsertOn("C3", Sub(f)
                            Pick(f.Cmb_Block, "DOOR")
-                           Pick(f.Cmb_Func, "A-DOOR")
+                           Pick(f.Cmb_BLayer, "A-DOOR")
                            f.Chk_AttrCal.Checked = True
                            f.Cmb_Tag.DroppedDown = True
                            Pick(f.Cmb_Tag, "TYPE")
@@ -78,7 +78,7 @@ Public Class FunctionTests
         Connect()
         InsertOn("B2", Sub(f)
                            Pick(f.Cmb_Block, "WINDOW")
-                           Pick(f.Cmb_Func, "A-GLAZ")
+                           Pick(f.Cmb_BLayer, "A-GLAZ")
                        End Sub)
         Dim circles As Action(Of Frm_InsertFunc) = Sub(f)
                                                         f.Opt_Area.Checked = True
@@ -104,7 +104,7 @@ Public Class FunctionTests
         Assert.Equal({XlsTable_Addin_Error12}, InsertOn("D4", Sub(f)
                                                                  f.Opt_Block.Checked = True
                                                                  Pick(f.Cmb_Block, "DOOR")
-                                                                 Pick(f.Cmb_Func, "*All*")
+                                                                 Pick(f.Cmb_BLayer, "*All*")
                                                                  f.Chk_AttrCal.Checked = True
                                                                  f.Cmb_Tag.DroppedDown = True
                                                                  Pick(f.Cmb_Tag, "TYPE")
@@ -134,7 +134,7 @@ Public Class FunctionTests
         Connect()
         InsertOn("B2", Sub(f)
                            Pick(f.Cmb_Block, "DOOR")
-                           Pick(f.Cmb_Func, "*All*")
+                           Pick(f.Cmb_BLayer, "*All*")
                        End Sub)
         OnUi(Sub()
                  Dim cell = Excel.ActiveSheet.Range("B2")

@@ -37,7 +37,7 @@ Public Class SettingsTests
                  f = m_Frm_Setup_All
                  Assert.Equal({"5", "Walls", "30"}, {f.Txt_Scale_CAD.Text, f.Txt_LayerLine.Text, f.Txt_TxtClrIndex.Text})
              End Sub)
-        Answering("Yes", Sub() f.Default_Renamed.PerformClick())
+        Answering("Yes", Sub() f.Cmd_Default.PerformClick())
         OnUi(Sub()
                  Assert.Equal({"1", ""}, {f.Txt_Scale_CAD.Text, f.Txt_LayerLine.Text})
                  f.Cmd_Cancel.PerformClick()

@@ -378,8 +378,7 @@ Module CommonModule
     ''' box.
     ''' </summary>
     Public Sub SetInstallRegPath()
-        Dim success As Boolean = QueryResult(WM_QUERYPATH,-1)
-        If success Then
+        If QueryResult(WM_QUERYPATH, -1) Then
             InstallRegPathSetupKey = m_Frm_Msg.Txt_Result.Text
         Else
             InstallRegPathSetupKey = ""
@@ -684,7 +683,7 @@ Module CommonModule
         pShapeText.Initialize()
         Dim lIndex As Short
         For lIndex = 0 To 160
-            pShapeText.szText(lIndex) = CByte(0)
+            pShapeText.szText(lIndex) = 0
         Next
     End Sub
 
@@ -749,7 +748,7 @@ Module CommonModule
         pCell.dbMergeHeight = 0
         pCell.dbMergeWidth = 0
         For lIndex = 0 To 2047
-            pCell.szText(lIndex) = CByte(0)
+            pCell.szText(lIndex) = 0
         Next
         pCell.dbTop = 0
         pCell.lVerticalAlignment = 0
@@ -772,9 +771,8 @@ Module CommonModule
     Public Function CreateMap(ByVal MapSize As Long) As Long
         On Error Resume Next
         MapHandle = 0
-        Dim bResult As Boolean
         m_Frm_Msg.Txt_Function.Text = MapSize
-        bResult = QueryResult(WM_QUERYMEMSIZE,0)
+        Call QueryResult(WM_QUERYMEMSIZE, 0)
         MapHandle = CreateFileMapping(-1, 0, 4, 0, MapSize, "ShareMemXlsData")
         If Err.LastDllError = ERROR_ALREADY_EXISTS Then
             CreateMap = 0
@@ -1620,7 +1618,7 @@ Module CommonModule
         oXL.XlsApp.DisplayStatusBar = ViewState
         ' The font list is passed through Txt_Function; the reply is not used.
         m_Frm_Msg.Txt_Function.Text = fontsName
-        Dim bResult = QueryResult(WM_USEFONTS,-1)
+        Call QueryResult(WM_USEFONTS, -1)
         ' Closing this handle does not discard the data while another process still holds a handle
         ' to the mapping.
         UnmapViewOfFile(MapAddress)

@@ -38,15 +38,15 @@ Me.Hide()
         End With
 
         Rst = 1
-        Rst = RegCreateKeyEx(HKEY_CURRENT_USER, InstallRegPathSetupKey, CLng(0), vbNullString, 0, KEY_SET_VALUE, SecAttr, rhk, CLng(0))
+        Rst = RegCreateKeyEx(HKEY_CURRENT_USER, InstallRegPathSetupKey, 0, vbNullString, 0, KEY_SET_VALUE, SecAttr, rhk, 0)
         If Rst = ERROR_SUCCESS Then
             Dim Buffer As String
-            RegSetValueEx(CLng(rhk), "SizeType", CLng(0), REG_SZ, lpData, LenB(lpData))
+            RegSetValueEx(rhk, "SizeType", 0, REG_SZ, lpData, LenB(lpData))
             Buffer = Trim(CStr(FontSizeOpt))
-            RegSetValueEx(CLng(rhk), "FontSizeOpt", CLng(0), REG_SZ, Buffer, LenB(Buffer))
+            RegSetValueEx(rhk, "FontSizeOpt", 0, REG_SZ, Buffer, LenB(Buffer))
 
             Buffer = Trim(CStr(FontOpt))
-            RegSetValueEx(CLng(rhk), "FontOpt", CLng(0), REG_SZ, Buffer, LenB(Buffer))
+            RegSetValueEx(rhk, "FontOpt", 0, REG_SZ, Buffer, LenB(Buffer))
             RegCloseKey(rhk)
         End If
 L0:
@@ -65,11 +65,11 @@ L0:
         FontSizeOpt = 0
         FontOpt = 1
         ' Defaults set above stay in force when the key or a value is missing.
-        Rst = RegOpenKeyEx(HKEY_CURRENT_USER, InstallRegPathSetupKey, CLng(0), KEY_QUERY_VALUE, rhk)
+        Rst = RegOpenKeyEx(HKEY_CURRENT_USER, InstallRegPathSetupKey, 0, KEY_QUERY_VALUE, rhk)
 		If Rst = ERROR_SUCCESS Then
             dwDataLen = 255
             Dim lpData As String = New String(Chr(0), dwDataLen)
-            RegQueryValueEx(rhk, "FontSizeOpt", CLng(0), ValType, lpData, dwDataLen)
+            RegQueryValueEx(rhk, "FontSizeOpt", 0, ValType, lpData, dwDataLen)
             ' Only numeric strings replace the default.
             If ValType = REG_SZ And IsNumeric(Trim(lpData)) Then
                 FontSizeOpt = Trim(lpData)
@@ -77,7 +77,7 @@ L0:
             ' The previous query overwrote the length, so it is reset before reuse.
             dwDataLen = 255
             lpData = New String(Chr(0), dwDataLen)
-            RegQueryValueEx(rhk, "FontOpt", CLng(0), ValType, lpData, dwDataLen)
+            RegQueryValueEx(rhk, "FontOpt", 0, ValType, lpData, dwDataLen)
             If ValType = REG_SZ And IsNumeric(Trim(lpData)) Then
                 FontOpt = Trim(lpData)
             End If

@@ -32,7 +32,7 @@ ErrorHandle:
 		
 		' A block list with no entries past index 0, or no block chosen, leaves the tag list
 		' empty.
-		If UBound(BlkTagArray) < 1 Or CStr(Cmb_Block.Text) = "" Then
+		If UBound(BlkTagArray) < 1 Or Cmb_Block.Text = "" Then
 			Exit Sub
 		End If
 		
@@ -68,7 +68,7 @@ DataErrHandler:
 		
 		Cmb_Value.Items.Clear()
 		
-		If CStr(Cmb_Block.Text) = "" Or CStr(Cmb_Tag.Text) = "" Then
+		If Cmb_Block.Text = "" Or Cmb_Tag.Text = "" Then
 			Exit Sub
 		End If
 		
@@ -105,7 +105,6 @@ DataErrHandler:
 		On Error Resume Next
 		Dim Trg_Range As Excel.Range
         Dim Temp_Str As String
-        Dim Result_Bln As Boolean
 
         If Opt_Block.Checked Then
             Temp_Str = BlockCal()
@@ -143,8 +142,7 @@ DataErrHandler:
 			.Txt_Function.Text = Temp_Str
 			' The cell value is written only when the query reports success. On failure the note
 			' keeps the formula but the old cell value stays.
-			Result_Bln = QueryResult(WM_QUERYVALUE, -1)
-			If Result_Bln Then
+			If QueryResult(WM_QUERYVALUE, -1) Then
 				Trg_Range.Value = .Txt_Result.Text
 			End If
 		End With
@@ -195,11 +193,9 @@ ErrorHandle:
 	End Sub
 	
 	Private Sub Opt_Area_CheckedChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Opt_Area.CheckedChanged
-		Dim Opt_Area_Bln As Boolean
 		' The event fires both when an option becomes checked and when it becomes unchecked. Only
 		' the newly checked option reapplies the enable state.
-		Opt_Area_Bln = eventSender.Checked
-		If Opt_Area_Bln Then
+		If eventSender.Checked Then
 			If Opt_Area.Checked Then
 				Cmb_Block.Enabled = False
 				Cmb_Block.BackColor = System.Drawing.SystemColors.Control
@@ -227,9 +223,7 @@ ErrorHandle:
 	End Sub
 	
 	Private Sub Opt_Block_CheckedChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Opt_Block.CheckedChanged
-		Dim Opt_Block_Bln As Boolean
-		Opt_Block_Bln = eventSender.Checked
-		If Opt_Block_Bln Then
+		If eventSender.Checked Then
 			If Opt_Block.Checked Then
 				Cmb_Block.Enabled = True
 				Cmb_Block.BackColor = System.Drawing.SystemColors.Window
@@ -264,9 +258,7 @@ ErrorHandle:
 	End Sub
 	
 	Private Sub Opt_Length_CheckedChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Opt_Length.CheckedChanged
-		Dim Opt_Length_Bln As Boolean
-		Opt_Length_Bln = eventSender.Checked
-		If Opt_Length_Bln Then
+		If eventSender.Checked Then
 			If Opt_Length.Checked Then
 				Cmb_Block.Enabled = False
 				Cmb_Block.BackColor = System.Drawing.SystemColors.Control

@@ -347,7 +347,7 @@ End Sub
 Private Sub Opt_LineClrByAcad_CheckedChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Opt_LineClrByAcad.CheckedChanged
     ' CheckedChanged fires for both the button being cleared and the one being checked, so only
     ' the newly checked button acts.
-    If CBool(eventSender.Checked) Then
+    If eventSender.Checked Then
         Txt_LineClrIndex.Enabled = True
         ' The By Excel and By Layer handlers use the button face colour to make the box look
         ' disabled.
@@ -358,7 +358,7 @@ Private Sub Opt_LineClrByAcad_CheckedChanged(ByVal eventSender As System.Object,
 End Sub
 
 Private Sub Opt_LineClrByExcel_CheckedChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Opt_LineClrByExcel.CheckedChanged
-    If CBool(eventSender.Checked) Then
+    If eventSender.Checked Then
         Txt_LineClrIndex.Enabled = False
         Txt_LineClrIndex.BackColor = System.Drawing.SystemColors.Control
         Cmd_LineClr.Enabled = False
@@ -367,7 +367,7 @@ Private Sub Opt_LineClrByExcel_CheckedChanged(ByVal eventSender As System.Object
 End Sub
 
 Private Sub Opt_LineClrByLayer_CheckedChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Opt_LineClrByLayer.CheckedChanged
-    If CBool(eventSender.Checked) Then
+    If eventSender.Checked Then
         Txt_LineClrIndex.Enabled = False
         Txt_LineClrIndex.BackColor = System.Drawing.SystemColors.Control
         Cmd_LineClr.Enabled = False
@@ -376,7 +376,7 @@ Private Sub Opt_LineClrByLayer_CheckedChanged(ByVal eventSender As System.Object
 End Sub
 
 Private Sub Opt_TxtClrByAcad_CheckedChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Opt_TxtClrByAcad.CheckedChanged
-    If CBool(eventSender.Checked) Then
+    If eventSender.Checked Then
         Txt_TxtClrIndex.Enabled = True
         Txt_TxtClrIndex.BackColor = System.Drawing.SystemColors.Window
         Cmd_TxtClr.Enabled = True
@@ -385,7 +385,7 @@ Private Sub Opt_TxtClrByAcad_CheckedChanged(ByVal eventSender As System.Object, 
 End Sub
 
 Private Sub Opt_TxtClrByExcel_CheckedChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Opt_TxtClrByExcel.CheckedChanged
-    If CBool(eventSender.Checked) Then
+    If eventSender.Checked Then
         Txt_TxtClrIndex.Enabled = False
         Txt_TxtClrIndex.BackColor = System.Drawing.SystemColors.Control
         Cmd_TxtClr.Enabled = False
@@ -394,7 +394,7 @@ Private Sub Opt_TxtClrByExcel_CheckedChanged(ByVal eventSender As System.Object,
 End Sub
 
 Private Sub Opt_TxtClrByLayer_CheckedChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Opt_TxtClrByLayer.CheckedChanged
-    If CBool(eventSender.Checked) Then
+    If eventSender.Checked Then
         Txt_TxtClrIndex.Enabled = False
         Txt_TxtClrIndex.BackColor = System.Drawing.SystemColors.Control
         Cmd_TxtClr.Enabled = False

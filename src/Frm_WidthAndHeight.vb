@@ -71,7 +71,7 @@ Friend Class Frm_WidthAndHeight
         retval = RegOpenKeyEx(HKEY_CURRENT_USER, key, 0, KEY_QUERY_VALUE, hKey)
         If retval = ERROR_SUCCESS Then
             lDataBufferSize = 255
-            strBuffer = New String(CStr(Chr(0)), lDataBufferSize)
+            strBuffer = New String(Chr(0), lDataBufferSize)
             retval = RegQueryValueEx(hKey, "SizeType", 0, REG_SZ, strBuffer, lDataBufferSize)
 
             ' The query resets the size to the number of bytes read. If the value is missing,

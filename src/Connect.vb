@@ -60,10 +60,10 @@ Partial Public Class Connect
 	Public Sub OnDisconnection(ByVal RemoveMode As Extensibility.ext_DisconnectMode, ByRef custom As System.Array) Implements Extensibility.IDTExtensibility2.OnDisconnection
 		' Delete the command bar entry and the menu entry when the add-in is unloaded
 		On Error Resume Next
-		' If no finish command completed, result 0 is reported with WM_FINISH on unload. A completed
-		' finish reports 1 itself and sets bFinish, so this call is skipped.
+		' If no finish command completed, FinishNotDraw is reported with WM_FINISH on unload. A
+		' completed finish reports FinishAndDraw itself and sets bFinish, so this call is skipped.
 		If Not bFinish Then
-			Call QueryResult(WM_FINISH, 0)
+			Call QueryResult(WM_FINISH, FinishNotDraw)
 		End If
 		'Delete the command bar entry
 		With FinishButton
@@ -358,7 +358,7 @@ L0:
 		' True here and False in FinishMenuItem_Click is the only difference between the two
 		' finish commands.
 		Call TransAllDataToAcad(True)
-		Call QueryResult(WM_FINISH, 1)
+		Call QueryResult(WM_FINISH, FinishAndDraw)
 		bFinish = True
 	End Sub
 	'*****************************************************************************
@@ -456,7 +456,7 @@ L0:
         End If
 		oXL.XlsApp.DisplayAlerts = False
 		Call TransAllDataToAcad(False)
-		Call QueryResult(WM_FINISH, 1)
+		Call QueryResult(WM_FINISH, FinishAndDraw)
 		bFinish = True
 	End Sub
 	'*****************************************************************************

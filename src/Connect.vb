@@ -5,7 +5,7 @@ Imports System.Runtime.InteropServices
 Imports Extensibility
 
 'Reference Microsoft Excel 10.0 Object Library
-'Reference Microsoft Office XP Record Object Library
+'Reference Microsoft Office 10.0 Object Library
 
 #Region " Read me for Add-in installation and setup information. "
 ' When run, the Add-in wizard prepared the registry for the Add-in.
